@@ -1,0 +1,959 @@
+using System;
+using System.Runtime.InteropServices;
+
+namespace NationalInstruments.Tdms.Internal
+{
+    internal static class TdmsChannelHelper
+    {
+        #region Public Static Members
+
+        #region Channel Methods
+
+        /// <summary>
+        /// Creates the channel in the native library and returns its handle. If the error code is
+        /// non-zero, this throws and no handle is returned.
+        /// </summary>
+        public static ChannelHandle AddChannel(ChannelGroupHandle file, TdmsDataType dataType, string groupName, string channelName, string unit)
+        {
+            ChannelHandle handle;
+            
+            int error = TdmsNativeMethods.TDMS_AddChannel(file, dataType, groupName, channelName, unit, out handle);
+            
+            ExceptionBuilder.CheckErrorAndThrow(error);
+            
+            return handle;
+        }
+
+        public static uint GetChannelCount(ChannelGroupHandle file)
+        {
+            uint numChannels;
+
+            int error = TdmsNativeMethods.TDMS_GetNumChannels(file, out numChannels);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            return numChannels;    
+        }
+
+        public static ChannelHandle[] GetChannels(ChannelGroupHandle file)
+        {
+            uint numChannels = GetChannelCount(file);
+
+            // Returns an empty array without calling the native list function when there are no
+            // channels.
+            if (numChannels == 0)
+            {
+                return new ChannelHandle[0];
+            }
+
+            return GetChannelsByCount(file, numChannels);
+        }
+
+        public static ChannelHandle[] GetChannelsByCount(ChannelGroupHandle file, uint numChannels)
+        {
+            IntPtr[] handles = new IntPtr[numChannels];
+
+            // The native call fills the array up to the count given. Callers of this overload must
+            // pass a count no larger than the real number of channels.
+            int error = TdmsNativeMethods.TDMS_GetChannels(file, handles, (UIntPtr)numChannels);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+            
+            ChannelHandle[] returnHandles = new ChannelHandle[numChannels];
+
+            for (uint i = 0; i < numChannels; i++)
+            {
+                // Each wrapper is tied to the file that owns the group, not to the group handle.
+                returnHandles[i] = new ChannelHandle(handles[i], file.GetOwnerFile());
+            }
+                        
+            return returnHandles;
+        }
+        #endregion
+
+        #region ChannelGroup Methods
+
+        /// <summary>
+        /// Dispatches on the declared type and unboxes the value to that exact type. A boxed value
+        /// of another width does not convert.
+        /// </summary>
+        public static void SetPropertyUntyped(
+            ChannelGroupHandle file, 
+            string name, 
+            Type type, 
+            object value)
+        {
+            if (type == typeof(sbyte))
+            {
+                SetInt8Property(file, name, (sbyte)value);
+            }
+            else if (type == typeof(byte))
+            {
+                SetUInt8Property(file, name, (byte)value);
+            }
+            else if (type == typeof(Int16))
+            {
+                SetInt16Property(file, name, (Int16)value);
+            }
+            else if (type == typeof(UInt16))
+            {
+                SetUInt16Property(file, name, (UInt16)value);
+            }
+            else if (type == typeof(Int32))
+            {
+                SetInt32Property(file, name, (Int32)value);
+            }
+            else if (type == typeof(UInt32))
+            {
+                SetUInt32Property(file, name, (UInt32)value);
+            }
+            else if (type == typeof(Int64))
+            {
+                SetInt64Property(file, name, (Int64)value);
+            }
+            else if (type == typeof(UInt64))
+            {
+                SetUInt64Property(file, name, (UInt64)value);
+            }
+            else if (type == typeof(Single))
+            {
+                SetSingleProperty(file, name, (Single)value);
+            }
+            else if (type == typeof(Double))
+            {
+                SetDoubleProperty(file, name, (Double)value);
+            }
+            else if (type == typeof(String))
+            {
+                // With "as", a value that is not a string is passed on as null instead of
+                // throwing. Every other branch casts, so a mismatched boxed value throws
+                // InvalidCastException, e.g. a boxed int with type Int64.
+                SetStringProperty(file, name, value as string);
+            }
+            else if (type == typeof(Boolean))
+            {
+                SetBooleanProperty(file, name, (Boolean)value);
+            }
+            else if (type == typeof(DateTime) || type == typeof(PrecisionDateTime))
+            {
+                if (value is DateTime)
+                {
+                    SetDateTimeProperty(file, name, (DateTime)value);
+
+                }
+                else if (value is PrecisionDateTime)
+                {
+                    SetPrecisionDateTimeProperty(file, name, (PrecisionDateTime)value);
+                }
+            }
+            else
+            {
+                // Any type not listed above, including decimal and char, is rejected.
+                throw ExceptionBuilder.UnknownDataType();
+            }
+        }
+
+        /// <summary>
+        /// Each setter wraps the single value in a one-element array whose element type must match
+        /// the property type tag.
+        /// </summary>
+        public static void SetInt8Property(ChannelGroupHandle file, string name, sbyte value)
+        {
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file, 
+                name, 
+                TdmsPropertyDataType.Int8Single, 
+                new sbyte[]{value});
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetUInt8Property(ChannelGroupHandle file, string name, byte value)
+        {
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.UInt8Single,
+                new byte[] { value });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetInt16Property(ChannelGroupHandle file, string name, Int16 value)
+        {
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.Int16Single,
+                new Int16[] { value });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetUInt16Property(ChannelGroupHandle file, string name, UInt16 value)
+        {
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.UInt16Single,
+                new UInt16[] { value });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetInt32Property(ChannelGroupHandle file, string name, Int32 value)
+        {
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.Int32Single,
+                new Int32[] { value });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetUInt32Property(ChannelGroupHandle file, string name, UInt32 value)
+        {
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.UInt32Single,
+                new UInt32[] { value });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetInt64Property(ChannelGroupHandle file, string name, Int64 value)
+        {
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.Int64Single,
+                new Int64[] { value });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetUInt64Property(ChannelGroupHandle file, string name, UInt64 value)
+        {
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.UInt64Single,
+                new UInt64[] { value });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetSingleProperty(ChannelGroupHandle file, string name, Single value)
+        {
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.SingleFloat,
+                new Double[] { value });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetDoubleProperty(ChannelGroupHandle file, string name, Double value)
+        {
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.DoubleFloat,
+                new Double[] { value });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetStringProperty(ChannelGroupHandle file, string name, String value)
+        {
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.String,
+                new String[] { value });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetBooleanProperty(ChannelGroupHandle file, string name, Boolean value)
+        {
+            // Booleans are stored as one byte, 1 for true and 0 for false.
+            Byte byteVal = Convert.ToByte(value);
+
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.Boolean,
+                new Byte[] { byteVal });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void SetDateTimeProperty(ChannelGroupHandle file, string name, DateTime value)
+        {
+            TdmsTimestamp stamp = TdmsDataConverter.DateTimeToTdmsDateTime(value);
+      
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.DateTime,
+                new TdmsTimestamp[] { stamp });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void SetPrecisionDateTimeProperty(ChannelGroupHandle file, string name, PrecisionDateTime value)
+        {
+            TdmsTimestamp stamp = TdmsDataConverter.PrecisionDateTimeToTdmsDateTime(value);
+            
+            int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
+                file,
+                name,
+                TdmsPropertyDataType.DateTime,
+                new TdmsTimestamp[] { stamp });
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        /// <summary>
+        /// Reads a named property of the given type and boxes it. The kind applies only to the two
+        /// date types.
+        /// </summary>
+        public static void GetPropertyUntyped(
+                ChannelGroupHandle file, 
+                string name, 
+                Type type, 
+                System.DateTimeKind dateTimeKind,
+                out object value)
+        {
+            // Starts as null so that every branch assigns it; a failing read throws and leaves no
+            // partial result.
+            value = null;
+
+            if (type == typeof(sbyte))
+            {
+                sbyte localSByte = new sbyte();
+                GetInt8Property(file, name, out localSByte);
+                value = localSByte;
+            }
+            else if (type == typeof(byte))
+            {
+                byte localByte = new byte();
+                GetUInt8Property(file, name, out localByte);
+                value = localByte;
+            }
+            else if (type == typeof(Int16))
+            {
+                Int16 localInt16 = new Int16();
+                GetInt16Property(file, name, out localInt16);
+                value = localInt16;
+            }
+            else if (type == typeof(UInt16))
+            {
+                UInt16 localUInt16 = new UInt16();
+                GetUInt16Property(file, name, out localUInt16);
+                value = localUInt16;
+            }
+            else if (type == typeof(Int32))
+            {
+                Int32 localInt32 = new Int32();
+                GetInt32Property(file, name, out localInt32);
+                value = localInt32;
+            }
+            else if (type == typeof(UInt32))
+            {
+                UInt32 localUInt32 = new UInt32();
+                GetUInt32Property(file, name, out localUInt32);
+                value = localUInt32;
+            }
+            else if (type == typeof(Int64))
+            {
+                Int64 localInt64 = new Int64();
+                GetInt64Property(file, name, out localInt64);
+                value = localInt64;
+            }
+            else if (type == typeof(UInt64))
+            {
+                UInt64 localUInt64 = new UInt64();
+                GetUInt64Property(file, name, out localUInt64);
+                value = localUInt64;
+            }
+            else if (type == typeof(Single))
+            {
+                Single localSingle = new Single();
+                GetSingleProperty(file, name, out localSingle);
+                value = localSingle;
+            }
+            else if (type == typeof(Double))
+            {
+                Double localDouble = new Double();
+                GetDoubleProperty(file, name, out localDouble);
+                value = localDouble;
+            }
+            else if (type == typeof(String))
+            {
+                String localString;
+                GetStringProperty(file, name, out localString);
+                value = localString;
+            }
+            else if (type == typeof(Boolean))
+            {
+                Boolean localBoolean = new Boolean();
+                GetBooleanProperty(file, name, out localBoolean);
+                value = localBoolean;
+            }
+            else if (type == typeof(DateTime) || type == typeof(PrecisionDateTime))
+            {
+                // Unlike the setter, the requested type picks the getter here, not a value,
+                // because there is no value yet.
+                if (type == typeof(DateTime))
+                {
+                    DateTime dateTime;
+                    TdmsChannelHelper.GetDateTimeProperty(file, name, dateTimeKind, out dateTime);
+                    value = dateTime;
+                }
+                else
+                {
+                    PrecisionDateTime dateTime;
+                    TdmsChannelHelper.GetPrecisionDateTimeProperty(file, name, dateTimeKind, out dateTime);
+                    value = dateTime;
+                }
+            }
+            else
+            {
+                // Unknown types throw before anything is read.
+                throw ExceptionBuilder.UnknownDataType();
+            }
+        }
+
+        public static void GetInt8Property(ChannelGroupHandle file, string name, out sbyte value)
+        {
+            // The size argument is the byte width of the value: 1 here and 2, 4 or 8 in the wider
+            // getters.
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)1);
+            
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void GetUInt8Property(ChannelGroupHandle file, string name, out byte value)
+        {
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)1);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void GetInt16Property(ChannelGroupHandle file, string name, out Int16 value)
+        {
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(Int16));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void GetUInt16Property(ChannelGroupHandle file, string name, out UInt16 value)
+        {
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(UInt16));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void GetInt32Property(ChannelGroupHandle file, string name, out Int32 value)
+        {
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(Int32));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void GetUInt32Property(ChannelGroupHandle file, string name, out UInt32 value)
+        {
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(UInt32));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }   
+
+        public static void GetInt64Property(ChannelGroupHandle file, string name, out Int64 value)
+        {
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(Int64));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void GetUInt64Property(ChannelGroupHandle file, string name, out UInt64 value)
+        {
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(UInt64));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+        public static void GetSingleProperty(ChannelGroupHandle file, string name, out Single value)
+        {
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)4);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+        public static void GetDoubleProperty(ChannelGroupHandle file, string name, out Double value)
+        {
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)8);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void GetStringProperty(ChannelGroupHandle file, string name, out String value)
+        {
+            UInt32 length = new UInt32();
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupStringPropertyLength(file, name, ref length);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            // The length must be read first so the builder can be sized before the value is
+            // fetched; a length above Int32.MaxValue would wrap negative in this cast.
+            System.Text.StringBuilder localSB = new System.Text.StringBuilder((Int32)length);
+
+            // Passes length + 1 as the buffer size, one more than the reported string length,
+            // which leaves room for a terminator the length does not count. The builder's capacity
+            // is only a starting size; the marshaller sizes the native buffer.
+            error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, localSB, (UIntPtr)(length + 1));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            value = localSB.ToString();
+        }
+
+
+        public static void GetBooleanProperty(ChannelGroupHandle file, string name, out Boolean value)
+        {
+            Byte byteVal;
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out byteVal, (UIntPtr)1);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            // Any non-zero byte reads back as true.
+            value = Convert.ToBoolean(byteVal);
+        }
+
+        public static void GetDateTimeProperty(
+            ChannelGroupHandle file,
+            string name,
+            System.DateTimeKind kind,
+            out DateTime value)
+        {
+            TdmsTimestamp timeStamp;
+            
+            // Passes 0 as the size here, unlike the numeric getters, which pass the width of their
+            // type.
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out timeStamp, (UIntPtr)(UInt32)0);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            value = TdmsDataConverter.TdmsDateTimeToDateTime(timeStamp, kind);
+        }
+
+        public static void GetPrecisionDateTimeProperty(
+            ChannelGroupHandle file,
+            string name,
+            System.DateTimeKind kind,
+            out PrecisionDateTime value)
+        {
+            TdmsTimestamp timeStamp;
+
+            // Same zero size as the DateTime getter; both read into one TdmsTimestamp.
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out timeStamp, (UIntPtr)(UInt32)0);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            value = TdmsDataConverter.TdmsDateTimeToPrecisionDateTime(timeStamp, kind);
+        }
+
+        public static bool ChannelGroupPropertyExists(ChannelGroupHandle file, string name)
+        {
+            int retValue = 0;
+
+            int error = TdmsNativeMethods.TDMS_ChannelGroupPropertyExists(file, name, ref retValue);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            // The native flag is an int; any non-zero value means the property exists.
+            return Convert.ToBoolean(retValue);
+        }
+
+        public static UInt32 GetChannelGroupPropertyCount(ChannelGroupHandle file)
+        {
+            UInt32 numProps = 0;
+
+            int error = TdmsNativeMethods.TDMS_GetNumChannelGroupProperties(file, ref numProps);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            return numProps;
+        }
+
+        public static TdmsPropertyDataType GetChannelGroupPropertyType(ChannelGroupHandle file, string name)
+        {
+            TdmsPropertyDataType type;
+
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupPropertyType(file, name, out type);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            return type;
+        }
+
+        /// <summary>
+        /// The name and type arrays are filled in the same order, so names[i] has types[i].
+        /// </summary>
+        public static void GetAllChannelGroupPropertyNamesAndTypes(
+            ChannelGroupHandle file,
+            out String[] names,
+            out TdmsPropertyDataType[] types)
+        {
+            UInt32 length = GetChannelGroupPropertyCount(file);
+
+            IntPtr[] nameHandles = new IntPtr[length];
+            types = new TdmsPropertyDataType[length];
+           
+            int error = TdmsNativeMethods.TDMS_GetAllChannelGroupPropertiesInternal(
+                file,
+                (UIntPtr)length,
+                nameHandles,
+                types,
+                null);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            names = TdmsDataConverter.IntPtrArrayToAnsiStringArray(nameHandles);
+
+            for (int i = 0; i < length; i++)
+            {
+                // Each name pointer came from the native call and is released with the native free
+                // routine. This must run only after the names have been copied into managed
+                // strings, or the copy would read freed memory.
+                TdmsNativeMethods.TDMS_FreeMemory(nameHandles[i]);
+            }
+        }
+
+        public static void GetAllChannelGroupPropertyValues(
+            ChannelGroupHandle file,
+            System.DateTimeKind kind,
+            out Object[] values)
+        {
+            UInt32 length = GetChannelGroupPropertyCount(file);
+
+            TdmsPropertyDataType[] types = new TdmsPropertyDataType[length];
+            IntPtr[] valueHandles = new IntPtr[length];
+
+            int error = TdmsNativeMethods.TDMS_GetAllChannelGroupPropertiesInternal(
+                file,
+                (UIntPtr)length,
+                null,
+                types,
+                valueHandles);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            values = TdmsDataConverter.IntPtrPropertyArrayToObjectArray(
+                valueHandles,
+                types,
+                kind);
+
+            for (int i = 0; i < length; i++)
+            {
+                // The values are converted to objects first and only then freed; swapping these
+                // steps would read released memory.
+                TdmsNativeMethods.TDMS_FreeMemory(valueHandles[i]);
+            }
+        }
+
+        public static void GetChannelGroupPropertyValues(
+                ChannelGroupHandle file,
+                String[] names,
+                System.DateTimeKind kind,
+                out Object[] values)
+        {
+            // Names may be empty; then every array has length 0 and the loops below do nothing.
+            UInt32 length = (UInt32)names.Length;
+
+            TdmsPropertyDataType[] types = new TdmsPropertyDataType[length];
+            IntPtr[] valueHandles = new IntPtr[length];
+
+            // Names are marshalled as ANSI pointers, one per name, in the same order as the types
+            // and valueHandles arrays.
+            IntPtr[] nameHandles = TdmsDataConverter.StringArrayToAnsiIntPtrArray(names);
+
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupPropertiesInternal(
+                file,
+                (UIntPtr)length,
+                nameHandles,
+                types,
+                valueHandles);
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+            values = TdmsDataConverter.IntPtrPropertyArrayToObjectArray(
+                valueHandles,
+                types,
+                kind);
+
+            for (int i = 0; i < length; i++)
+            {
+                // Value pointers were allocated by the native side, so they go back through
+                // TDMS_FreeMemory.
+                TdmsNativeMethods.TDMS_FreeMemory(valueHandles[i]);
+            }
+            foreach (IntPtr intPtr in nameHandles)
+            {
+                // Name pointers were made on the managed side by StringArrayToAnsiIntPtrArray and
+                // are freed with FreeHGlobal, not the native routine. If a call above throws,
+                // these are not freed.
+                Marshal.FreeHGlobal(intPtr);
+            }
+        }
+
+        #endregion
+
+        #region DataAccess Methods
+
+        public static void AppendInt8Values(ChannelHandle[] channels, sbyte[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            // Each channel handle is turned into a raw pointer before the call. The counts are
+            // cast through UInt32, so lengths above UInt32.MaxValue are not expected.
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                data,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendUInt8Values(ChannelHandle[] channels, byte[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                data,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendInt16Values(ChannelHandle[] channels, short[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                data,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendUInt16Values(ChannelHandle[] channels, ushort[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                data,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendInt32Values(ChannelHandle[] channels, Int32[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                data,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendUInt32Values(ChannelHandle[] channels, UInt32[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                data,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendInt64Values(ChannelHandle[] channels, Int64[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                data,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendUInt64Values(ChannelHandle[] channels, UInt64[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                data,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendSingleValues(ChannelHandle[] channels, float[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                data,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendDoubleValues(ChannelHandle[] channels, double[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                data,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendStringValues(ChannelHandle[] channels, String[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                data,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendBooleanValues(ChannelHandle[] channels, Boolean[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+            // Booleans are converted to a byte array before marshalling. The count still comes
+            // from data.Length, so this assumes one byte per value, e.g. 6 bools become 6 bytes.
+            Byte[] marshalData = DataConverter.Convert<Byte[]>(data);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                marshalData,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+
+        }
+
+        public static void AppendDateTimeValues(ChannelHandle[] channels, DateTime[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+            // Timestamps are converted first, and the value count is taken from the source array,
+            // so the converter must keep one timestamp per input value.
+            TdmsTimestamp[] marshalData = TdmsDataConverter.DateTimeArrayToTdmsDateTimeArray(data);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                marshalData,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void AppendPrecisionDateTimeValues(ChannelHandle[] channels, PrecisionDateTime[] data, TdmsDataLayout layout, bool countsInBytes)
+        {
+            IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
+            // Same count rule as the DateTime overload: one timestamp per PrecisionDateTime.
+            TdmsTimestamp[] marshalData = TdmsDataConverter.PrecisionDateTimeArrayToTdmsDateTimeArray(data);
+
+            int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
+                handleArray,
+                (UIntPtr)(UInt32)channels.Length,
+                marshalData,
+                (UIntPtr)(UInt32)data.Length,
+                layout,
+                Convert.ToInt32(countsInBytes));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+        #endregion
+
+        #endregion
+
+    }
+}
