@@ -14,11 +14,32 @@ Partial Public Class ELVITRO840_Form1
     Public Const MAX_X_PARAMETER As Integer = 20000
     Public Const MAX_Y_PARAMETER As Integer = 12000
     Private status_svr1 As Int16
+    Private status_svr2 As Int16
+    Private status_svr3 As Int16
+    Private status_svr4 As Int16
 
 
 #Region "Basic_Setting_INFO"
 
     Public CT_Secondary As Single
+    Public CT_Primary As Single
+    Public PT_Primary As Single
+    Public PT_Secondary As Single
+    Public Voltage_Ratio_Scale As Single
+    Public Current_Ratio_Scale As Single
+    Public Power_Ratio_Scale As Single
+    Public IRMS_Null As Single
+    Public Maximum_voltage As Integer
+    Public Maximum_Current As Integer
+    Public Maximum_Power As Integer
+    Public Mode_AO As UShort
+    Public SW_Version As Single
+    Public Serial_Number As Integer
+    Public Year_Month As Integer
+    Public EMU_Phase_Status As Short
+    Public Power_Direction_Flag As Short
+    Public Energy_Counter As Integer
+    Public Energy_Counter_Calibration_Cte As Integer
 #End Region
 
 #Region "Analog_Output_INFO"

@@ -53,6 +53,11 @@ Partial Public Class ELVITRO840_Form1
     ''' fails only when that line runs.
     ''' </summary>
     Public m_svr1 As Object
+    Public m_svr2 As Object
+    Public m_svr3 As Object
+    Public m_svr4 As Object
+    Public m_svr7 As Object
+    Public m_svr8 As Object
     Public status_1 As Boolean
     Public ID_MODBUS As UShort
     Public Wiring_code As UShort

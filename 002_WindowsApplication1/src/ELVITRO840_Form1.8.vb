@@ -174,7 +174,7 @@ Partial Public Class ELVITRO840_Form1
 
     End Sub
 
-    Private Sub NumericUpDown2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NumericUpDown2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown2.ValueChanged
         ' Both numeric boxes show the same ID. poll_define runs after the new ID is set so that
         ' polling uses it.
         ID_MODBUS = Convert.ToUInt16(NumericUpDown2.Value)
@@ -182,7 +182,7 @@ Partial Public Class ELVITRO840_Form1
         poll_define()
 
     End Sub
-    Private Sub PictureBox9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox9.Click
         ' Clearing all three flags drops every password level at once.
         Password_check = False
         Password_Calibration_check = False
@@ -199,7 +199,7 @@ Partial Public Class ELVITRO840_Form1
         GroupBox37.Enabled = False
     End Sub
 
-    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
         GroupBox37.Enabled = True
         GroupBox16.Enabled = False
     End Sub

@@ -20,6 +20,19 @@ Partial Public Class ELVITRO840_Form1
     Public P_unit As String
     Public Q_unit As String
     Public S_unit As String
+    Public PT_Pri_Phase_str As String
+    Public PT_Pri_Line_str As String
+    Public PT_Pri_unit_str As String
+    Public PT_Sec_Phase_str As String
+    Public PT_Sec_Line_str As String
+    Public PT_Sec_unit_str As String
+    Public CT_Pri_str As String
+    Public CT_Pri_unit_str As String
+    Public CT_Sec_str As String
+    Public CT_Sec_unit_str As String
+    Public PT_Ratio_Line_str As String
+    Public PT_Ratio_Phase_str As String
+    Public CT_Ratio_str As String
     Public V_ratio As Single
     Public I_ratio As Single
     Public P_ratio As Single
