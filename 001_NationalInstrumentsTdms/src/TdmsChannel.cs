@@ -104,10 +104,10 @@ namespace NationalInstruments.Tdms {
             }
             this.filePath = filePath;
             this.group = group;
-            handle = TdmsChannelHelper.CreateChannel(this.group.Handle, channelDataType, internalName, channelDescription, channelUnitString);
-            // The group is refreshed so that it sees the new channel. Any earlier link is then
-            // cleared.
-            this.group.Refresh();
+            handle = TdmsChannelHelper.AddChannel(this.group.Handle, channelDataType, internalName, channelDescription, channelUnitString);
+            // The parent file is saved if auto save is on, now that it holds the new channel. Any
+            // earlier link is then cleared.
+            this.group.FlushParentFile();
             linkedChannel = null;
         }
 
@@ -287,11 +287,11 @@ namespace NationalInstruments.Tdms {
         }
 
         internal void RefreshGroup() {
-            group.Refresh();
+            group.FlushParentFile();
         }
 
         internal void SetGroupAutoSave(bool save) {
-            group.ApplyAutoSave(save);
+            group.SaveParentFile(save);
         }
 
         internal TdmsDataType DataType {
@@ -804,7 +804,7 @@ namespace NationalInstruments.Tdms {
             }
             // This applies the save decision to the group after the write has succeeded. If the
             // append throws, it is never reached.
-            group.ApplyAutoSave(save);
+            group.SaveParentFile(save);
         }
 
         internal bool HasProperty(string name) {
@@ -860,7 +860,7 @@ namespace NationalInstruments.Tdms {
             }
             if (handle != null) {
                 TdmsDataAccessor.SetChannelProperty(handle, propertyName, value);
-                group.Refresh();
+                group.FlushParentFile();
             }
         }
 

@@ -196,7 +196,7 @@ namespace NationalInstruments.Tdms
 
             FileOperations.SetFileProperty(tdmsFile.Handle, _fullName, type, _value);
             // Tells the file that its properties changed once the native write returns.
-            tdmsFile.NotifyOfPropertyChange();
+            tdmsFile.AutoSaveIfEnabled();
         }
 
         internal void SaveToChannelGroup(string propertyName, TdmsChannelGroup tdmsChannelGroup)
@@ -206,7 +206,7 @@ namespace NationalInstruments.Tdms
             Type type = GetDataType();
 
             TdmsChannelHelper.SetPropertyUntyped(tdmsChannelGroup.Handle, _fullName, type, _value);
-            tdmsChannelGroup.NotifyOfPropertyChange();
+            tdmsChannelGroup.FlushParentFile();
         }
 
         internal void SaveToChannel(string propertyName, TdmsChannel tdmsChannel)
@@ -289,7 +289,7 @@ namespace NationalInstruments.Tdms
 						TdmsChannelGroup tdmsChannelGroup = (TdmsChannelGroup)_container;
 						// The type check prevents a read of a non-string "name" property as a
 						// string, which would otherwise fail in the native call.
-						if (tdmsChannelGroup.PropertyExists(NameProperty) 
+						if (tdmsChannelGroup.HasProperty(NameProperty) 
 							&& TdmsChannelHelper.GetChannelGroupPropertyType(tdmsChannelGroup.Handle, NameProperty) == TdmsPropertyDataType.String)
 						{
 							TdmsChannelHelper.GetStringProperty(tdmsChannelGroup.Handle, NameProperty, out channelGroupName);
@@ -301,13 +301,11 @@ namespace NationalInstruments.Tdms
 					{
 						TdmsChannel tdmsChannel = (TdmsChannel)_container;
 						// Same rule as for groups, applied to the channel's parent group.
-						if (tdmsChannel.Parent.PropertyExists(NameProperty)
+						if (tdmsChannel.Parent.HasProperty(NameProperty)
 							&& TdmsChannelHelper.GetChannelGroupPropertyType(tdmsChannel.Parent.Handle, NameProperty) == TdmsPropertyDataType.String)
 						{
 							TdmsChannelHelper.GetStringProperty(tdmsChannel.Parent.Handle, NameProperty, out channelGroupName);
 						}
-						// The channel uses HasProperty while groups use PropertyExists. Both only
-						// guard the typed read that follows.
 						if (tdmsChannel.HasProperty(NameProperty)
 							&& TdmsDataAccessor.GetChannelPropertyType(tdmsChannel.Handle, NameProperty) == TdmsPropertyDataType.String)
 						{
@@ -605,12 +603,12 @@ namespace NationalInstruments.Tdms
                     case PropertyOwnerKind.File:
                         TdmsFile tdmsFile = (TdmsFile)_container;
                         FileOperations.SetFileProperty(tdmsFile.Handle, _fullName, type, value);
-                        tdmsFile.NotifyOfPropertyChange();
+                        tdmsFile.AutoSaveIfEnabled();
                         break;
                     case PropertyOwnerKind.ChannelGroup:
                         TdmsChannelGroup tdmsChannelGroup = (TdmsChannelGroup)_container;
                         TdmsChannelHelper.SetPropertyUntyped(tdmsChannelGroup.Handle, _fullName, type, value);
-                        tdmsChannelGroup.NotifyOfPropertyChange();
+                        tdmsChannelGroup.FlushParentFile();
                         break;
                     case PropertyOwnerKind.Channel:
                         TdmsChannel tdmsChannel = (TdmsChannel)_container;

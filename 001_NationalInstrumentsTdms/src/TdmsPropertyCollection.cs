@@ -103,7 +103,7 @@ namespace NationalInstruments.Tdms
         {
             m_groupName = groupName;
             m_parent = parentGroup;
-            m_groupType = PropertyOwnerKind.Group;
+            m_groupType = PropertyOwnerKind.ChannelGroup;
 
             // Create a strongly-typed collection of properties based on this group type
             string[] propertyNames;
@@ -176,7 +176,7 @@ namespace NationalInstruments.Tdms
                     TdmsFile file = (TdmsFile)m_parent.Parent.Parent;
                     TdmsDataAccessor.GetAllChannelPropertyValues(((TdmsChannel)m_parent).Handle, file.DateTimeKind, out retArray);
                 }
-                else if (m_groupType == PropertyOwnerKind.Group)
+                else if (m_groupType == PropertyOwnerKind.ChannelGroup)
                 {
                     TdmsFile file = (TdmsFile)m_parent.Parent;
                     TdmsChannelHelper.GetAllChannelGroupPropertyValues(((TdmsChannelGroup)m_parent).Handle, file.DateTimeKind, out retArray);
@@ -222,7 +222,7 @@ namespace NationalInstruments.Tdms
                     TdmsDataAccessor.GetChannelPropertyValues(((TdmsChannel)m_parent).Handle, propertyNames, file.DateTimeKind,
                         out retArray);
                 }
-                else if (m_groupType == PropertyOwnerKind.Group)
+                else if (m_groupType == PropertyOwnerKind.ChannelGroup)
                 {
                     TdmsFile file = (TdmsFile)m_parent.Parent;
                     TdmsChannelHelper.GetChannelGroupPropertyValues(((TdmsChannelGroup)m_parent).Handle, propertyNames, file.DateTimeKind,
@@ -426,7 +426,7 @@ namespace NationalInstruments.Tdms
                     case PropertyOwnerKind.File:
                         value.SaveToFile(m_groupName, (TdmsFile)m_parent);
                         break;
-                    case PropertyOwnerKind.Group:
+                    case PropertyOwnerKind.ChannelGroup:
                         value.SaveToChannelGroup(m_groupName, (TdmsChannelGroup)m_parent);
                         break;
                     case PropertyOwnerKind.Channel:

@@ -1,12 +1,12 @@
 namespace NationalInstruments.Tdms.Internal
 {
     /// <summary>
-    /// Values 0, 1 and 2 keep their order: Start, Middle, End.
+    /// Values 0, 1 and 2 keep their order: File, ChannelGroup, Channel.
     /// </summary>
     internal enum PropertyOwnerKind
     {
-        Start = 0,
-        Middle = 1,
-        End = 2,
+        File = 0,
+        ChannelGroup = 1,
+        Channel = 2,
     }
 }

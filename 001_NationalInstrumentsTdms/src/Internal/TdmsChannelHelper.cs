@@ -13,11 +13,11 @@ namespace NationalInstruments.Tdms.Internal
         /// Creates the channel in the native library and returns its handle. If the error code is
         /// non-zero, this throws and no handle is returned.
         /// </summary>
-        public static ChannelHandle AddChannel(ChannelGroupHandle file, TdmsDataType dataType, string groupName, string channelName, string unit)
+        public static ChannelHandle AddChannel(ChannelGroupHandle file, TdmsDataType dataType, string name, string description, string unit)
         {
             ChannelHandle handle;
             
-            int error = TdmsNativeMethods.TDMS_AddChannel(file, dataType, groupName, channelName, unit, out handle);
+            int error = TdmsNativeMethods.TDMS_AddChannel(file, dataType, name, description, unit, out handle);
             
             ExceptionBuilder.CheckErrorAndThrow(error);
             
@@ -162,7 +162,7 @@ namespace NationalInstruments.Tdms.Internal
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
                 file, 
                 name, 
-                TdmsPropertyDataType.Int8Single, 
+                TdmsPropertyDataType.Int8, 
                 new sbyte[]{value});
 
             ExceptionBuilder.CheckErrorAndThrow(error);
@@ -174,7 +174,7 @@ namespace NationalInstruments.Tdms.Internal
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
                 file,
                 name,
-                TdmsPropertyDataType.UInt8Single,
+                TdmsPropertyDataType.UInt8,
                 new byte[] { value });
 
             ExceptionBuilder.CheckErrorAndThrow(error);
@@ -186,7 +186,7 @@ namespace NationalInstruments.Tdms.Internal
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
                 file,
                 name,
-                TdmsPropertyDataType.Int16Single,
+                TdmsPropertyDataType.Int16,
                 new Int16[] { value });
 
             ExceptionBuilder.CheckErrorAndThrow(error);
@@ -198,7 +198,7 @@ namespace NationalInstruments.Tdms.Internal
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
                 file,
                 name,
-                TdmsPropertyDataType.UInt16Single,
+                TdmsPropertyDataType.UInt16,
                 new UInt16[] { value });
 
             ExceptionBuilder.CheckErrorAndThrow(error);
@@ -210,7 +210,7 @@ namespace NationalInstruments.Tdms.Internal
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
                 file,
                 name,
-                TdmsPropertyDataType.Int32Single,
+                TdmsPropertyDataType.Int32,
                 new Int32[] { value });
 
             ExceptionBuilder.CheckErrorAndThrow(error);
@@ -222,7 +222,7 @@ namespace NationalInstruments.Tdms.Internal
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
                 file,
                 name,
-                TdmsPropertyDataType.UInt32Single,
+                TdmsPropertyDataType.UInt32,
                 new UInt32[] { value });
 
             ExceptionBuilder.CheckErrorAndThrow(error);
@@ -234,7 +234,7 @@ namespace NationalInstruments.Tdms.Internal
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
                 file,
                 name,
-                TdmsPropertyDataType.Int64Single,
+                TdmsPropertyDataType.Int64,
                 new Int64[] { value });
 
             ExceptionBuilder.CheckErrorAndThrow(error);
@@ -246,7 +246,7 @@ namespace NationalInstruments.Tdms.Internal
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
                 file,
                 name,
-                TdmsPropertyDataType.UInt64Single,
+                TdmsPropertyDataType.UInt64,
                 new UInt64[] { value });
 
             ExceptionBuilder.CheckErrorAndThrow(error);
@@ -258,7 +258,7 @@ namespace NationalInstruments.Tdms.Internal
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
                 file,
                 name,
-                TdmsPropertyDataType.SingleFloat,
+                TdmsPropertyDataType.Float,
                 new Double[] { value });
 
             ExceptionBuilder.CheckErrorAndThrow(error);
@@ -270,7 +270,7 @@ namespace NationalInstruments.Tdms.Internal
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
                 file,
                 name,
-                TdmsPropertyDataType.DoubleFloat,
+                TdmsPropertyDataType.Double,
                 new Double[] { value });
 
             ExceptionBuilder.CheckErrorAndThrow(error);
@@ -731,7 +731,7 @@ namespace NationalInstruments.Tdms.Internal
 
         #region DataAccess Methods
 
-        public static void AppendInt8Values(ChannelHandle[] channels, sbyte[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendInt8Values(ChannelHandle[] channels, sbyte[] data, TdmsDataLayout layout, bool saveFile)
         {
             // Each channel handle is turned into a raw pointer before the call. The counts are
             // cast through UInt32, so lengths above UInt32.MaxValue are not expected.
@@ -743,12 +743,12 @@ namespace NationalInstruments.Tdms.Internal
                 data,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendUInt8Values(ChannelHandle[] channels, byte[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendUInt8Values(ChannelHandle[] channels, byte[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
 
@@ -758,12 +758,12 @@ namespace NationalInstruments.Tdms.Internal
                 data,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendInt16Values(ChannelHandle[] channels, short[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendInt16Values(ChannelHandle[] channels, short[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
 
@@ -773,12 +773,12 @@ namespace NationalInstruments.Tdms.Internal
                 data,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendUInt16Values(ChannelHandle[] channels, ushort[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendUInt16Values(ChannelHandle[] channels, ushort[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
 
@@ -788,12 +788,12 @@ namespace NationalInstruments.Tdms.Internal
                 data,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendInt32Values(ChannelHandle[] channels, Int32[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendInt32Values(ChannelHandle[] channels, Int32[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
 
@@ -803,12 +803,12 @@ namespace NationalInstruments.Tdms.Internal
                 data,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendUInt32Values(ChannelHandle[] channels, UInt32[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendUInt32Values(ChannelHandle[] channels, UInt32[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
 
@@ -818,12 +818,12 @@ namespace NationalInstruments.Tdms.Internal
                 data,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendInt64Values(ChannelHandle[] channels, Int64[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendInt64Values(ChannelHandle[] channels, Int64[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
 
@@ -833,12 +833,12 @@ namespace NationalInstruments.Tdms.Internal
                 data,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendUInt64Values(ChannelHandle[] channels, UInt64[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendUInt64Values(ChannelHandle[] channels, UInt64[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
 
@@ -848,12 +848,12 @@ namespace NationalInstruments.Tdms.Internal
                 data,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendSingleValues(ChannelHandle[] channels, float[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendSingleValues(ChannelHandle[] channels, float[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
 
@@ -863,12 +863,12 @@ namespace NationalInstruments.Tdms.Internal
                 data,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendDoubleValues(ChannelHandle[] channels, double[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendDoubleValues(ChannelHandle[] channels, double[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
 
@@ -878,12 +878,12 @@ namespace NationalInstruments.Tdms.Internal
                 data,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendStringValues(ChannelHandle[] channels, String[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendStringValues(ChannelHandle[] channels, String[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
 
@@ -893,12 +893,12 @@ namespace NationalInstruments.Tdms.Internal
                 data,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendBooleanValues(ChannelHandle[] channels, Boolean[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendBooleanValues(ChannelHandle[] channels, Boolean[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
             // Booleans are converted to a byte array before marshalling. The count still comes
@@ -911,13 +911,13 @@ namespace NationalInstruments.Tdms.Internal
                 marshalData,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
         }
 
-        public static void AppendDateTimeValues(ChannelHandle[] channels, DateTime[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendDateTimeValues(ChannelHandle[] channels, DateTime[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
             // Timestamps are converted first, and the value count is taken from the source array,
@@ -930,12 +930,12 @@ namespace NationalInstruments.Tdms.Internal
                 marshalData,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void AppendPrecisionDateTimeValues(ChannelHandle[] channels, PrecisionDateTime[] data, TdmsDataLayout layout, bool countsInBytes)
+        public static void AppendPrecisionDateTimeValues(ChannelHandle[] channels, PrecisionDateTime[] data, TdmsDataLayout layout, bool saveFile)
         {
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
             // Same count rule as the DateTime overload: one timestamp per PrecisionDateTime.
@@ -947,7 +947,7 @@ namespace NationalInstruments.Tdms.Internal
                 marshalData,
                 (UIntPtr)(UInt32)data.Length,
                 layout,
-                Convert.ToInt32(countsInBytes));
+                Convert.ToInt32(saveFile));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }

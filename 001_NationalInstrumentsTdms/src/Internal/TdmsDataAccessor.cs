@@ -252,61 +252,61 @@ namespace NationalInstruments.Tdms.Internal
 			if (type == typeof(sbyte))
 			{
 				sbyte property = (sbyte)data;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.ti8, new sbyte[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Int8, new sbyte[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(byte))
 			{
 				byte property = (byte)data;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tu8, new byte[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.UInt8, new byte[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(short))
 			{
 				short property = (short)data;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.ti16, new short[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Int16, new short[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(ushort))
 			{
 				ushort property = (ushort)data;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tu16, new ushort[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.UInt16, new ushort[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(int))
 			{
 				int property = (int)data;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.ti32, new int[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Int32, new int[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(uint))
 			{
 				uint property = (uint)data;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tu32, new uint[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.UInt32, new uint[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(long))
 			{
 				long property = (long)data;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.ti64, new long[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Int64, new long[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(ulong))
 			{
 				ulong property = (ulong)data;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tu64, new ulong[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.UInt64, new ulong[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(float))
 			{
 				float property = (float)data;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tsgl, new double[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Float, new double[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(double))
 			{
 				double property = (double)data;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tdb, new double[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Double, new double[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(string))
@@ -314,7 +314,7 @@ namespace NationalInstruments.Tdms.Internal
 				// The 'as' cast yields null when data is not a string, and that null is passed on
 				// to the native call.
 				string property = data as string;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tstring, new string[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.String, new string[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(bool))
@@ -344,67 +344,67 @@ namespace NationalInstruments.Tdms.Internal
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, sbyte property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.ti8, new sbyte[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Int8, new sbyte[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, byte property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tu8, new byte[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.UInt8, new byte[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, short property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.ti16, new short[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Int16, new short[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, ushort property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tu16, new ushort[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.UInt16, new ushort[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, int property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.ti32, new int[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Int32, new int[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, uint property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tu32, new uint[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.UInt32, new uint[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, long property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.ti64, new long[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Int64, new long[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, ulong property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tu64, new ulong[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.UInt64, new ulong[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, float property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tsgl, new double[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Float, new double[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, double property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tdb, new double[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Double, new double[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, string property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tstring, new string[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.String, new string[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
@@ -413,7 +413,7 @@ namespace NationalInstruments.Tdms.Internal
 			// The bool is stored as one byte, 1 for true and 0 for false, under the tBoolean type
 			// tag.
 			byte propertyInternal = Convert.ToByte(property);
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tBoolean, new byte[] { propertyInternal });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Boolean, new byte[] { propertyInternal });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
@@ -422,7 +422,7 @@ namespace NationalInstruments.Tdms.Internal
 			// The value is converted to the native timestamp struct and sent as a one-element
 			// array tagged tTimeStamp.
 			TdmsTimestamp propertyInternal = TdmsDataConverter.DateTimeToTdmsDateTime(property);
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tTimeStamp, new TdmsTimestamp[] { propertyInternal });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.DateTime, new TdmsTimestamp[] { propertyInternal });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
@@ -431,7 +431,7 @@ namespace NationalInstruments.Tdms.Internal
 			// PrecisionDateTime uses the same tTimeStamp tag as DateTime, so either type can read
 			// the property back.
 			TdmsTimestamp propertyInternal = TdmsDataConverter.PrecisionDateTimeToTdmsDateTime(property);
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.tTimeStamp, new TdmsTimestamp[] { propertyInternal });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.DateTime, new TdmsTimestamp[] { propertyInternal });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
@@ -647,17 +647,17 @@ namespace NationalInstruments.Tdms.Internal
 			return numValues;
 		}
 
-		// Returns AsNotExist if the data inside the channel handle doesn't give us a valid datatype.
+		// Returns (TdmsDataType)0 if the data inside the channel handle doesn't give us a valid datatype.
 		public static TdmsDataType GetDataType(ChannelHandle channelHandle)
 		{
 			// Unlike the other calls, this one never throws. Any nonzero error code maps to
-			// AsNotExist, so callers must check for that value.
+			// (TdmsDataType)0, so callers must check for that value.
 			TdmsDataType type;
 			int errorCode = TdmsNativeMethods.TDMS_GetDataType(channelHandle, out type);
 			if (errorCode == 0)
 				return type;
 			else
-				return TdmsDataType.AsNotExist;
+				return (TdmsDataType)0;
 		}
 
 		public static bool ChannelPropertyExists(ChannelHandle channelHandle, string propertyName)

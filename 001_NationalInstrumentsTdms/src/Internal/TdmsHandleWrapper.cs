@@ -34,7 +34,7 @@ namespace NationalInstruments.Tdms.Internal
         {
             m_properties = new Hashtable();
             m_container = file;
-            m_type = PropertyOwnerKind.TdmsFile;
+            m_type = PropertyOwnerKind.File;
         }
 
         /// <summary>
@@ -45,7 +45,7 @@ namespace NationalInstruments.Tdms.Internal
         {
             m_properties = new Hashtable();
             m_container = group;
-            m_type = PropertyOwnerKind.TdmsChannelGroup;
+            m_type = PropertyOwnerKind.ChannelGroup;
         }
 
         /// <summary>
@@ -56,7 +56,7 @@ namespace NationalInstruments.Tdms.Internal
         {
             m_properties = new Hashtable();
             m_container = channel;
-            m_type = PropertyOwnerKind.TdmsChannel;
+            m_type = PropertyOwnerKind.Channel;
         }
 
         /// <summary>
@@ -95,15 +95,15 @@ namespace NationalInstruments.Tdms.Internal
                 // Item has not been accessed before, perform the add to be tracked.
                 switch (m_type)
                 {
-                    case PropertyOwnerKind.TdmsFile:
+                    case PropertyOwnerKind.File:
                         TdmsFile tdmsFile = (TdmsFile)m_container;
                         propExists = FileOperations.FilePropertyExists(tdmsFile.Handle, name);
                         break;
-                    case PropertyOwnerKind.TdmsChannel:
+                    case PropertyOwnerKind.Channel:
                         TdmsChannel tdmsChannel = (TdmsChannel)m_container;
                         propExists = TdmsDataAccessor.ChannelPropertyExists(tdmsChannel.Handle, name);
                         break;
-                    case PropertyOwnerKind.TdmsChannelGroup:
+                    case PropertyOwnerKind.ChannelGroup:
                         TdmsChannelGroup tdmsGroup = (TdmsChannelGroup)m_container;
                         propExists = TdmsChannelHelper.ChannelGroupPropertyExists(tdmsGroup.Handle, name);
                         break;
@@ -493,7 +493,7 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="val">The Int8 value to set the property to.</param>
         public static void SetFileProperty(FileHandle file, string propName, SByte val)
         {
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
                                                         TdmsPropertyDataType.Int8,
                                                         new SByte[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
@@ -507,7 +507,7 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="val">The UInt8 value to set the property to.</param>
         public static void SetFileProperty(FileHandle file, string propName, Byte val)
         {
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
                                                         TdmsPropertyDataType.UInt8,
                                                         new Byte[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
@@ -521,7 +521,7 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="val">The Int16 value to set the property to.</param>
         public static void SetFileProperty(FileHandle file, string propName, Int16 val)
         {
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
                                                         TdmsPropertyDataType.Int16,
                                                         new Int16[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
@@ -535,7 +535,7 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="val">The UInt16 value to set the property to.</param>
         public static void SetFileProperty(FileHandle file, string propName, UInt16 val)
         {
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
                                                         TdmsPropertyDataType.UInt16,
                                                         new UInt16[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
@@ -549,7 +549,7 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="val">The Int32 value to set the property to.</param>
         public static void SetFileProperty(FileHandle file, string propName, Int32 val)
         {
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
                                                         TdmsPropertyDataType.Int32,
                                                         new Int32[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
@@ -563,7 +563,7 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="val">The UInt32 value to set the property to.</param>
         public static void SetFileProperty(FileHandle file, string propName, UInt32 val)
         {
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
                                                         TdmsPropertyDataType.UInt32,
                                                         new UInt32[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
@@ -577,7 +577,7 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="val">The Int64 value to set the property to.</param>
         public static void SetFileProperty(FileHandle file, string propName, Int64 val)
         {
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
                                                         TdmsPropertyDataType.Int64,
                                                         new Int64[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
@@ -591,7 +591,7 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="val">The UInt64 value to set the property to.</param>
         public static void SetFileProperty(FileHandle file, string propName, UInt64 val)
         {
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
                                                         TdmsPropertyDataType.UInt64,
                                                         new UInt64[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
@@ -605,8 +605,8 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="val">The float value to set the property to.</param>
         public static void SetFileProperty(FileHandle file, string propName, Single val)
         {
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
-                                                        TdmsPropertyDataType.Float32,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
+                                                        TdmsPropertyDataType.Float,
                                                         new Double[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
         }
@@ -619,8 +619,8 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="val">The double value to set the property to.</param>
         public static void SetFileProperty(FileHandle file, string propName, Double val)
         {
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
-                                                        TdmsPropertyDataType.Float64,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
+                                                        TdmsPropertyDataType.Double,
                                                         new Double[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
         }
@@ -633,7 +633,7 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="val">The string value to set the property to.</param>
         public static void SetFileProperty(FileHandle file, string propName, String val)
         {
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
                                                         TdmsPropertyDataType.String,
                                                         new string[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
@@ -649,7 +649,7 @@ namespace NationalInstruments.Tdms.Internal
         {
             // Booleans are stored as a single byte: 1 for true and 0 for false.
             byte byteVal = Convert.ToByte(val);
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
                                                         TdmsPropertyDataType.Boolean,
                                                         new byte[1] { byteVal });
             ExceptionBuilder.CheckErrorAndThrow(status);
@@ -666,8 +666,8 @@ namespace NationalInstruments.Tdms.Internal
             // DateTime is converted into the library's timestamp structure before it is stored as
             // a TimeStamp property.
             TdmsTimestamp tdmsTime = TdmsDataConverter.DateTimeToTdmsDateTime(val);
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
-                                                        TdmsPropertyDataType.TimeStamp,
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
+                                                        TdmsPropertyDataType.DateTime,
                                                         new TdmsTimestamp[1] { tdmsTime });
             ExceptionBuilder.CheckErrorAndThrow(status);
         }
@@ -681,8 +681,8 @@ namespace NationalInstruments.Tdms.Internal
         public static void SetFileProperty(FileHandle file, string propName, PrecisionDateTime val)
         {
             TdmsTimestamp tdmsTime = TdmsDataConverter.PrecisionDateTimeToTdmsDateTime(val);
-            int status = TdmsNativeMethods.SetFileProperty(file, propName,
-                                                        TdmsPropertyDataType.TimeStamp, 
+            int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
+                                                        TdmsPropertyDataType.DateTime, 
                                                         new TdmsTimestamp[1] { tdmsTime });
             ExceptionBuilder.CheckErrorAndThrow(status);
         }
