@@ -1,7 +1,5 @@
 ' Stand-in for NationalInstruments.UI.WindowsForms.Led of the NationalInstruments.UI library,
 ' which is not to be had: a plain control that draws a lamp, lit when Value is True.
-Imports System.Drawing
-Imports System.Windows.Forms
 
 Namespace NationalInstruments.UI.WindowsForms
 

@@ -1,8 +1,5 @@
 ' Stand-in for NationalInstruments.UI.WindowsForms.Meter of the NationalInstruments.UI library,
 ' which is not to be had: a plain control that draws Value as a bar against Range, with Caption.
-Imports System.Drawing
-Imports System.Windows.Forms
-Imports NationalInstruments.UI
 
 Namespace NationalInstruments.UI.WindowsForms
 

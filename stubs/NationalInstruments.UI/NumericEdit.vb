@@ -1,8 +1,6 @@
 ' Stand-in for NationalInstruments.UI.WindowsForms.NumericEdit of the NationalInstruments.UI
 ' library, which is not to be had: an up/down number box with a Double Value kept within Range
 ' that raises AfterChangeValue after each change.
-Imports System.Windows.Forms
-Imports NationalInstruments.UI
 
 Namespace NationalInstruments.UI.WindowsForms
 

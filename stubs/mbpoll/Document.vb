@@ -2,8 +2,6 @@
 ' serial line, neither of which is to be had: one simulated meter of 240 holding registers per
 ' process, loaded from the file named by ELVITRO840_REGISTERS, else from ELVITRO840_registers.txt
 ' next to this assembly (lines "address value", '#' starts a comment line, other registers 0).
-Imports System.IO
-Imports System.Runtime.InteropServices
 
 Namespace mbpoll
 
