@@ -2236,18 +2236,13 @@ namespace NationalInstruments.Tdms
             for (int i = 0; i < channels.Length; ++i)
             {
                 TdmsChannel channelToWriteTo = channels[i];
-                // Signals are written in reverse. Channel i receives signal Count - (i + 1), so
-                // with 3 signals, channel 0 gets signal 2 and channel 2 gets signal 0. The
-                // channel's NI_DigitalLine value is still i.
-                int invertedIndex = waveform.Signals.Count - (i + 1);
-
                 // Operation needs to be explicitly byte, in order to avoid T data type mismatch.
-                byte[] digitalData = new byte[waveform.Signals[invertedIndex].States.Count];
+                byte[] digitalData = new byte[waveform.Signals[i].States.Count];
                 for (int j = 0; j < digitalData.Length; ++j)
                 {
                     // Each state is narrowed to a byte per sample, matching the byte-only check on
                     // the target channels.
-                    digitalData[j] = (byte)waveform.Signals[invertedIndex].States[j];
+                    digitalData[j] = (byte)waveform.Signals[i].States[j];
                 }
 
                 channelToWriteTo.AppendData<byte>(digitalData, saveFile);
@@ -2625,13 +2620,11 @@ namespace NationalInstruments.Tdms
             // instead of regular timing.
             if (incrementValue != 0)
             {
-                // The stored start time is moved back by the offset. For example, a stored start
-                // of 10.5 s with an offset of 0.5 s gives a start of 10.0 s plus a 0.5 s offset.
-                preciseTiming = PrecisionWaveformTiming.CreateWithRegularInterval(increment1, preciseDataStartTime - offsetFromStartTime, offsetFromStartTime);
+                preciseTiming = PrecisionWaveformTiming.CreateWithRegularInterval(increment1, preciseDataStartTime, offsetFromStartTime);
             }
             else
             {
-                preciseTiming = PrecisionWaveformTiming.CreateWithNoInterval(preciseDataStartTime - offsetFromStartTime, offsetFromStartTime);
+                preciseTiming = PrecisionWaveformTiming.CreateWithNoInterval(preciseDataStartTime, offsetFromStartTime);
             }
 
             return preciseTiming;

@@ -438,7 +438,7 @@ namespace NationalInstruments.Tdms
                     throw ExceptionBuilder.FileNotInitialized();
 
                 var channelGroup = new TdmsChannelGroup(name);
-                channelGroup.Attach(_path, this);
+                channelGroup.Attach(_internalPath, this);
                 return channelGroup;
             }
         }
@@ -454,7 +454,7 @@ namespace NationalInstruments.Tdms
                     throw ExceptionBuilder.FileNotInitialized();
 
                 var channelGroup = new TdmsChannelGroup(name, description);
-                channelGroup.Attach(_path, this);
+                channelGroup.Attach(_internalPath, this);
                 return channelGroup;
             }
         }
@@ -475,7 +475,7 @@ namespace NationalInstruments.Tdms
                 if( channelGroup.Parent != null)
                     throw ExceptionBuilder.ChannelGroupAlreadyMemberOfFile();
 
-                channelGroup.Attach(_path, this);
+                channelGroup.Attach(_internalPath, this);
             }
         }
 
@@ -503,7 +503,7 @@ namespace NationalInstruments.Tdms
                         TdmsChannelHelper.GetStringProperty(groupHandle, NameProperty, out groupName);
                         // The comparison is ordinal and case-sensitive.
                         if( groupName == name)
-                            channelGroup = new TdmsChannelGroup(_path, this, groupHandle);
+                            channelGroup = new TdmsChannelGroup(_internalPath, this, groupHandle);
                     }
                 }
                 return channelGroup;
@@ -524,7 +524,7 @@ namespace NationalInstruments.Tdms
                     throw ExceptionBuilder.FileNotInitialized();
 
                 TdmsProperty tdmsProp = new TdmsProperty(name, dataType, value);
-                tdmsProp.SaveToFile(_path, this);
+                tdmsProp.SaveToFile(_internalPath, this);
                 return tdmsProp;
             }
         }
@@ -545,7 +545,7 @@ namespace NationalInstruments.Tdms
                 if( property.Parent != null)
                     throw ExceptionBuilder.PropertyAlreadyMember();
 
-                property.SaveToFile(_path, this);
+                property.SaveToFile(_internalPath, this);
             }
         }
 
@@ -567,7 +567,7 @@ namespace NationalInstruments.Tdms
                     exist = FileOperations.FilePropertyExists(_handle, name);
                 TdmsProperty property = null;
                 if( exist )
-                    property = new TdmsProperty(_path, this, name);
+                    property = new TdmsProperty(_internalPath, this, name);
                 return property;
             }
         }

@@ -397,6 +397,7 @@ static int load(const char *path, int ro, File **out)
         r.p = s + 28 + roff;
         if (!e && (toc & 0x8)) e = raw(&r, l, nl, toc & 0x20);
     }
+    if (!e && s != buf + sz) e = E_FORMAT;                 /* bytes too few for a lead-in */
     free(buf); free(l); l = NULL; nl = 0;
     if (e) { ffree(f); return e; }
     walk(&f->root, &l, &nl, 1);
