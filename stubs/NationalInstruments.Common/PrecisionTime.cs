@@ -76,11 +76,5 @@ namespace NationalInstruments
             long carry = fraction < span.fractionalSeconds ? 1 : 0;
             return new PrecisionDateTime(time.wholeSeconds + span.wholeSeconds + carry, fraction, time.kind);
         }
-
-        public static PrecisionDateTime operator -(PrecisionDateTime time, PrecisionTimeSpan span)
-        {
-            long borrow = span.fractionalSeconds != 0 ? 1 : 0;
-            return time + new PrecisionTimeSpan(-span.wholeSeconds - borrow, unchecked(0UL - span.fractionalSeconds));
-        }
     }
 }

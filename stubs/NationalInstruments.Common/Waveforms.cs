@@ -90,12 +90,26 @@ namespace NationalInstruments
 
         public PrecisionDateTime[] GetPrecisionTimeStamps()
         {
-            return precisionTiming.GetTimeStamps(0, samples.Length);
+            return PrecisionTimeStamps(0, samples.Length);
         }
 
         public void GetPrecisionTimeStamps(int sampleIndex, int count, PrecisionDateTime[] destination, int destinationIndex)
         {
-            Array.Copy(precisionTiming.GetTimeStamps(sampleIndex, count), 0, destination, destinationIndex, count);
+            Array.Copy(PrecisionTimeStamps(sampleIndex, count), 0, destination, destinationIndex, count);
+        }
+
+        /// <summary>
+        /// The precise time stamps follow Timing when Timing was set last.
+        /// </summary>
+        private PrecisionDateTime[] PrecisionTimeStamps(int sampleIndex, int count)
+        {
+            if (IsPrecisionTimingInitialized)
+            {
+                return precisionTiming.GetTimeStamps(sampleIndex, count);
+            }
+
+            return Array.ConvertAll(timing.GetTimeStamps(sampleIndex, count), time => new PrecisionDateTime(time.Ticks / TimeSpan.TicksPerSecond,
+                (ulong)(time.Ticks % TimeSpan.TicksPerSecond * (PrecisionTimeSpan.FractionsPerSecond / TimeSpan.TicksPerSecond)), time.Kind));
         }
     }
 
