@@ -462,7 +462,7 @@ Partial Public Class ELVITRO840_Form1
             Case 51
                 Return "Active power Phase L3"
             Case 52
-                Return "Active Power Total"
+                Return "Active power Total"
             Case 65
                 Return "Reactive power Phase L1"
             Case 66

@@ -205,7 +205,7 @@ Inherits System.Windows.Forms.Form
     End Sub
     ''' <summary>
     ''' Star-connection secondary: limits and write are scaled by √3 as in Button65. Example: 190.5
-    ''' V becomes 19050, then 10998.4, then 10998.
+    ''' V becomes 19050, then 10998.5, then 10999.
     ''' </summary>
     Private Sub Button66_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button66.Click
         Dim PT_Secondary As UInt32
