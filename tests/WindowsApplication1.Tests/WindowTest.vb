@@ -1,6 +1,3 @@
-Imports System.Globalization
-Imports System.Runtime.ExceptionServices
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
