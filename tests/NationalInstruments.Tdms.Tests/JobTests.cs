@@ -50,6 +50,10 @@ public class JobTests : TdmsTestBase
             Assert.Equal(format, file.FileFormat);
             file.GetChannelGroup("g").GetChannel("c").AppendData(3);
         }
+        byte[] leadIn = System.IO.File.ReadAllBytes(path);
+        Assert.Equal("TDSm", System.Text.Encoding.ASCII.GetString(leadIn, 0, 4));
+        Assert.Equal(format == TdmsFileFormat.Version10 ? 4712 : 4713, BitConverter.ToInt32(leadIn, 8));
+        Assert.Equal(byteOrder == TdmsByteOrder.BigEndian, (leadIn[4] & 0x40) != 0);
         using (TdmsFile file = Unlicensed.File(path, new TdmsFileOptions(format, TdmsFileAccess.Read)))
         {
             Assert.Equal(TdmsFileAccess.Read, file.Access);
