@@ -144,14 +144,15 @@ Partial Public Class ELVITRO840_Form1
         End If
     End Sub
     ''' <summary>
-    ''' Each poll reads 30 holding registers, in blocks starting at 0, 30, 60, 90, 180 and 210, so
-    ''' registers 120 to 179 are never read.
+    ''' Each poll reads 30 holding registers, in blocks starting at 0, 30, 60, 90, 120, 180 and 210, so
+    ''' registers 150 to 179 are never read.
     ''' </summary>
     Private Sub poll_define()
         m_svr1 = CreateObject("mbpoll.Document")
         m_svr2 = CreateObject("mbpoll.Document")
         m_svr3 = CreateObject("mbpoll.Document")
         m_svr4 = CreateObject("mbpoll.Document")
+        m_svr5 = CreateObject("mbpoll.Document")
         m_svr7 = CreateObject("mbpoll.Document")
         m_svr8 = CreateObject("mbpoll.Document")
 
@@ -159,6 +160,7 @@ Partial Public Class ELVITRO840_Form1
         status_svr2 = m_svr2.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 30, 30, CUShort(50))
         status_svr3 = m_svr3.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 60, 30, CUShort(50))
         status_svr4 = m_svr4.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 90, 30, CUShort(50))
+        status_svr4 = m_svr5.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 120, 30, CUShort(50))
         status_svr4 = m_svr7.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 180, 30, CUShort(50))
         status_svr4 = m_svr8.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 210, 30, CUShort(50))
     End Sub

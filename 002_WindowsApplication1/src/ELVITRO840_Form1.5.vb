@@ -56,6 +56,7 @@ Partial Public Class ELVITRO840_Form1
     Public m_svr2 As Object
     Public m_svr3 As Object
     Public m_svr4 As Object
+    Public m_svr5 As Object
     Public m_svr7 As Object
     Public m_svr8 As Object
     Public status_1 As Boolean

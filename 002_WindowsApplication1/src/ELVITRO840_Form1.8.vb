@@ -27,6 +27,8 @@ Partial Public Class ELVITRO840_Form1
                 Return (m_svr3.Register(MODBUS_Address - 60))
             Case 90 To 119
                 Return (m_svr4.Register(MODBUS_Address - 90))
+            Case 120 To 149
+                Return (m_svr5.Register(MODBUS_Address - 120))
 
             Case 180 To 209
                 Return (m_svr7.Register(MODBUS_Address - 180))

@@ -275,6 +275,8 @@ Public Class JobTests
                 Type(W.TextBox35, "40000") : Click(W.Button72)
                 Assert.Equal({65000, 40000}, {Reg(131) And &HFFFF, Reg(130) And &HFFFF})
                 Assert.Equal({"Energy Pulse Rate Must be between 700 to 65000 imp/KWH !"}, Boxes)
+                Tick()
+                Assert.Equal({"65000", "40000"}, {W.Label132.Text, W.Label355.Text})
             End Sub)
     End Sub
 
