@@ -42,7 +42,7 @@ struct Obj {
     uint32_t rtype; uint64_t rcount, rbytes;    /* raw data index while reading */
 };
 typedef struct { Obj **ch; size_t nch; uint64_t m; int inter; } Rec;  /* an append not yet saved */
-struct File { Obj root; char *path; uint32_t ver; int big, ro; Rec *recs; size_t nrec; };
+struct File { Obj root; char *path; uint32_t ver; int big, ro, renamed; Rec *recs; size_t nrec; };
 
 typedef struct { unsigned char *p; size_t n, cap; } Buf;
 typedef struct { const unsigned char *p, *e; int big, bad; } Rd;
@@ -226,14 +226,35 @@ static int seg(File *f, FILE *fp, Obj **o, size_t n, const uint64_t *cnt, int in
     for (k = 0; inter && k < cnt[0]; k++)
         for (i = 0; i < n; i++) bput(&r, o[i]->data + (o[i]->saved + k) * tsz(o[i]->type), tsz(o[i]->type), big);
     if (r.n) toc |= 0x8;
-    bput(&l, "TDSm", 4, 0); b32(&l, toc, 0); b32(&l, f->ver, 0); b64(&l, m.n + r.n, 0); b64(&l, m.n, 0);
+    bput(&l, "TDSm", 4, 0); b32(&l, toc, 0); b32(&l, f->ver, big); b64(&l, m.n + r.n, big); b64(&l, m.n, big);
     ok = fwrite(l.p, 1, l.n, fp) == l.n && fwrite(m.p, 1, m.n, fp) == m.n && (!r.n || fwrite(r.p, 1, r.n, fp) == r.n);
     for (i = 0; cnt && i < n; i++) o[i]->saved += cnt[i];
     free(l.p); free(m.p); free(r.p);
     return ok ? 0 : E_IO;
 }
 
-/* Appends to the file on disk: one segment with the new or changed objects, then one per append. */
+/* Rewrites the file on disk as one segment holding every object with all its properties and values. */
+static int whole(File *f)
+{
+    Obj **l = NULL;
+    size_t n = 0, i;
+    uint64_t *cnt;
+    FILE *fp;
+    int e;
+    walk(&f->root, &l, &n, 1);
+    cnt = malloc(n * sizeof *cnt);
+    for (i = 0; i < n; i++) { cnt[i] = l[i]->n; l[i]->saved = 0; l[i]->dirty = 0; }
+    if (!(fp = fopen(f->path, "wb"))) e = E_IO;
+    else {
+        e = seg(f, fp, l, n, cnt, 0, 1);
+        if (fclose(fp) && !e) e = E_IO;
+    }
+    free(cnt); free(l);
+    return e;
+}
+
+/* Appends to the file on disk: one segment with the new or changed objects, then one per append.
+   After a rename the old paths are in the file, so it is written anew instead. */
 static int flush(File *f)
 {
     Obj **d = NULL;
@@ -241,6 +262,11 @@ static int flush(File *f)
     int e = 0;
     FILE *fp;
     if (f->ro) return 0;
+    if (f->renamed) {
+        for (i = 0; i < f->nrec; i++) free(f->recs[i].ch);
+        f->nrec = 0; f->renamed = 0;
+        return whole(f);
+    }
     walk(&f->root, &d, &n, 0);
     if (n || f->nrec) {
         if (!(fp = fopen(f->path, "ab"))) { free(d); return E_IO; }
@@ -386,12 +412,14 @@ static int load(const char *path, int ro, File **out)
     f = fnew(path, ro);
     for (s = buf; !e && buf + sz - s >= 28; s = end) {
         Rd r = { s + 4, buf + sz, 0, 0 };
-        uint32_t toc = r32(&r), ver = r32(&r);
-        uint64_t next = r64(&r), roff = r64(&r);
+        uint32_t toc = r32(&r), ver;
+        uint64_t next, roff;
+        r.big = !!(toc & 0x40);                    /* the mask is little-endian, the rest of the lead-in in its order */
+        ver = r32(&r); next = r64(&r); roff = r64(&r);
         end = next > (uint64_t)(buf + sz - s - 28) ? buf + sz : s + 28 + next;
         if (memcmp(s, "TDSm", 4) || (ver != 4712 && ver != 4713) || roff > (uint64_t)(end - s - 28)) { e = E_FORMAT; break; }
         if (first) { f->ver = ver; f->big = !!(toc & 0x40); first = 0; }
-        r.big = !!(toc & 0x40); r.e = end;
+        r.e = end;
         if (toc & 0x4) nl = 0;
         if (toc & 0x2) e = meta(f, &r, &l, &nl);
         r.p = s + 28 + roff;
@@ -414,22 +442,11 @@ static int load(const char *path, int ro, File **out)
 static int rewrite(const char *path, int fmt)
 {
     File *f;
-    Obj **l = NULL;
-    size_t n = 0, i;
-    uint64_t *cnt;
-    FILE *fp;
     int e;
     if ((e = load(path, 0, &f))) return e;
     if (fmt) { f->ver = fmt == 1 ? 4712 : 4713; f->big = f->big && fmt == 2; }
-    walk(&f->root, &l, &n, 1);
-    cnt = malloc(n * sizeof *cnt);
-    for (i = 0; i < n; i++) { cnt[i] = l[i]->n; l[i]->saved = 0; }
-    if (!(fp = fopen(path, "wb"))) e = E_IO;
-    else {
-        e = seg(f, fp, l, n, cnt, 0, 1);
-        if (fclose(fp) && !e) e = E_IO;
-    }
-    free(cnt); free(l); ffree(f);
+    e = whole(f);
+    ffree(f);
     return e;
 }
 
@@ -495,7 +512,7 @@ int TDMS_GetFileFormat(const char *path, int *fmt)
     if (!fp) return E_NOFILE;
     n = fread(b, 1, 12, fp);
     fclose(fp);
-    memcpy(&ver, b + 8, 4);
+    ver = b[4] & 0x40 ? (uint32_t)b[8] << 24 | b[9] << 16 | b[10] << 8 | b[11] : (uint32_t)b[11] << 24 | b[10] << 16 | b[9] << 8 | b[8];
     if (n < 12 || memcmp(b, "TDSm", 4) || (ver != 4712 && ver != 4713)) return E_FORMAT;
     *fmt = ver == 4712 ? 1 : 2;
     return 0;
@@ -605,6 +622,10 @@ static int pset(Obj *o, const char *name, uint32_t t, const void *v)
     if (!tsz(t) || (p && p->type != t)) return E_TYPE;
     if (t == 9) { x = (float)*(const double *)v; v = &x; }
     if (t == 32) v = *(char *const *)v;
+    if (o->parent && t == 32 && !strcmp(name, "name") && strcmp(v, o->name)) {   /* the name property renames the object */
+        if (kid(o->parent, v)) return E_EXISTS;
+        free(o->name); o->name = sdup(v); o->file->renamed = 1;
+    }
     pput(o, name, t, v);
     return 0;
 }

@@ -1,4 +1,5 @@
 using System;
+using System.Buffers.Binary;
 using System.ComponentModel;
 using System.IO;
 using System.Linq;
@@ -52,8 +53,11 @@ public class JobTests : TdmsTestBase
         }
         byte[] leadIn = System.IO.File.ReadAllBytes(path);
         Assert.Equal("TDSm", System.Text.Encoding.ASCII.GetString(leadIn, 0, 4));
-        Assert.Equal(format == TdmsFileFormat.Version10 ? 4712 : 4713, BitConverter.ToInt32(leadIn, 8));
-        Assert.Equal(byteOrder == TdmsByteOrder.BigEndian, (leadIn[4] & 0x40) != 0);
+        bool big = (leadIn[4] & 0x40) != 0;
+        Assert.Equal(byteOrder == TdmsByteOrder.BigEndian, big);
+        Assert.Equal(format == TdmsFileFormat.Version10 ? 4712 : 4713, big ? BinaryPrimitives.ReadInt32BigEndian(leadIn.AsSpan(8)) : BinaryPrimitives.ReadInt32LittleEndian(leadIn.AsSpan(8)));
+        long next = big ? BinaryPrimitives.ReadInt64BigEndian(leadIn.AsSpan(12)) : BinaryPrimitives.ReadInt64LittleEndian(leadIn.AsSpan(12));
+        Assert.Equal("TDSm", System.Text.Encoding.ASCII.GetString(leadIn, 28 + (int)next, 4));
         using (TdmsFile file = Unlicensed.File(path, new TdmsFileOptions(format, TdmsFileAccess.Read)))
         {
             Assert.Equal(TdmsFileAccess.Read, file.Access);

@@ -1,5 +1,6 @@
 using System;
 using System.ComponentModel;
+using System.Linq;
 using NationalInstruments;
 using NationalInstruments.Tdms;
 using Xunit;
@@ -173,6 +174,36 @@ public class RuleTests : TdmsTestBase
             Assert.Equal(new[] { 1 }, channel.GetData<int>());
             Assert.Null(channel.GetProperty("p"));
             Assert.Equal("", file.Author);
+        }
+    }
+
+    [Fact]
+    public void RenameIsRefusedForASiblingsNameAndMovesTheObjectInTheFile()
+    {
+        using (TdmsFile file = NewFile())
+        {
+            TdmsChannelGroup group = AddGroup(file, "G");
+            TdmsChannel channel = AddChannel(group, "c", TdmsDataType.Int32);
+            TdmsChannel sibling = AddChannel(group, "d", TdmsDataType.Int32);
+            channel.AddProperty(Unlicensed.Property("p", TdmsPropertyDataType.Int32, 7));
+            channel.AppendData(new[] { 1, 2 });
+            file.Save();
+            group.Name = "G2";
+            channel.Name = "c2";
+            Assert.Throws<TdmsException>(() => sibling.Name = "c2");
+            AddGroup(file, "G");
+            channel.AppendData(3);
+        }
+        string text = System.Text.Encoding.Latin1.GetString(System.IO.File.ReadAllBytes(PathOf("test.tdms")));
+        Assert.DoesNotContain("/'G'/", text);
+        Assert.DoesNotContain("'/'c'", text);
+        using (TdmsFile file = OpenFile("test.tdms", TdmsFileAccess.Read))
+        {
+            Assert.Equal(new[] { "G2", "G" }, file.GetChannelGroups().Select(g => g.Name));
+            TdmsChannel channel = file.GetChannelGroup("G2").GetChannel("c2");
+            Assert.Equal(new[] { 1, 2, 3 }, channel.GetData<int>());
+            Assert.Equal(7, channel.GetProperty("p").GetValue<int>());
+            Assert.Equal(new[] { "c2", "d" }, file.GetChannelGroup("G2").GetChannels().Select(c => c.Name));
         }
     }
 }
