@@ -418,7 +418,7 @@ static int load(const char *path, int ro, File **out)
         ver = r32(&r); next = r64(&r); roff = r64(&r);
         end = next > (uint64_t)(buf + sz - s - 28) ? buf + sz : s + 28 + next;
         if (memcmp(s, "TDSm", 4) || (ver != 4712 && ver != 4713) || roff > (uint64_t)(end - s - 28)) { e = E_FORMAT; break; }
-        if (first) { f->ver = ver; f->big = !!(toc & 0x40); first = 0; }
+        if (first) { f->ver = ver; f->big = r.big; first = 0; }
         r.e = end;
         if (toc & 0x4) nl = 0;
         if (toc & 0x2) e = meta(f, &r, &l, &nl);
@@ -505,14 +505,16 @@ int TDMS_ConvertFileFormat(const char *path, int fmt) { return fmt == 1 || fmt =
 
 int TDMS_GetFileFormat(const char *path, int *fmt)
 {
-    unsigned char b[12];
+    unsigned char b[12] = {0};
+    Rd r = { b + 4, b + 12, 0, 0 };
     uint32_t ver;
     FILE *fp = path ? fopen(path, "rb") : NULL;
     size_t n;
     if (!fp) return E_NOFILE;
     n = fread(b, 1, 12, fp);
     fclose(fp);
-    ver = b[4] & 0x40 ? (uint32_t)b[8] << 24 | b[9] << 16 | b[10] << 8 | b[11] : (uint32_t)b[11] << 24 | b[10] << 16 | b[9] << 8 | b[8];
+    r.big = !!(r32(&r) & 0x40);                    /* as in load: the mask, then the version in its order */
+    ver = r32(&r);
     if (n < 12 || memcmp(b, "TDSm", 4) || (ver != 4712 && ver != 4713)) return E_FORMAT;
     *fmt = ver == 4712 ? 1 : 2;
     return 0;
