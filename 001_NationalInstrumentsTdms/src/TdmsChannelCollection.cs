@@ -134,10 +134,8 @@ namespace NationalInstruments.Tdms
                 value.AttachToGroup(m_fileHandle, m_channelGroup);
                 m_innerChannelList.Add(value);
 
-                // IndexOf on the inner list compares references, so the result is the first slot
-                // holding this same object; if the object was added twice, that is the earlier
-                // slot, not the new last one.
-                return m_innerChannelList.IndexOf(value);
+                // The new item is the last slot of the inner list.
+                return m_innerChannelList.Count - 1;
             }
         }
 
@@ -565,13 +563,15 @@ namespace NationalInstruments.Tdms
                 if (Count > array.Length - arrayIndex)
                     throw ExceptionBuilder.NotEnoughCapacity();
 
-                // The bounds checks come before the type check, so a wrongly typed array that is
-                // also too short reports the bounds error first. Only an array whose run-time type
-                // is TdmsChannel[] is accepted, even if its declared type is
-                // ITdmsContainerObject[].
+                // A TdmsChannel[] at run time is filled through the typed CopyTo; any other array,
+                // such as an ITdmsContainerObject[], element by element, where an array that
+                // cannot hold a TdmsChannel throws from SetValue.
                 TdmsChannel[] typedArray = array as TdmsChannel[];
                 if (typedArray == null)
-                    throw ExceptionBuilderBase.TypedCollectionDoesNotSupportType(typeof(TdmsChannel), array);
+                {
+                    ((ICollection)this).CopyTo(array, arrayIndex);
+                    return;
+                }
 
                 this.CopyTo(typedArray, arrayIndex);
             }

@@ -1838,7 +1838,7 @@ namespace NationalInstruments.Tdms
                     double[] doulbes = new double[preciseTimeStamps.Length];
                     for (int j = 0; j < preciseTimeStamps.Length; ++j)
                     {
-                        doulbes[j] = preciseTimeStamps[j].WholeSeconds;
+                        doulbes[j] = preciseTimeStamps[j].WholeSeconds + preciseTimeStamps[j].FractionalSeconds * TdmsDataConverter.SecondsPerFraction;
                     }
 
                     timingChannel.AppendData<double>(doulbes, waveformWriteOptions.SaveFile);
@@ -2066,7 +2066,7 @@ namespace NationalInstruments.Tdms
                         doubles = new double[preciseTimeStamps.Length];
                         for (int j = 0; j < preciseTimeStamps.Length; ++j)
                         {
-                            doubles[j] = preciseTimeStamps[j].WholeSeconds;
+                            doubles[j] = preciseTimeStamps[j].WholeSeconds + preciseTimeStamps[j].FractionalSeconds * TdmsDataConverter.SecondsPerFraction;
                         }
 
                         // Write the timing data to the timing channels.
@@ -2096,7 +2096,7 @@ namespace NationalInstruments.Tdms
                             double[] doubles = new double[preciseTimeStamps.Length];
                             for (int j = 0; j < preciseTimeStamps.Length; ++j)
                             {
-                                doubles[j] = preciseTimeStamps[j].WholeSeconds;
+                                doubles[j] = preciseTimeStamps[j].WholeSeconds + preciseTimeStamps[j].FractionalSeconds * TdmsDataConverter.SecondsPerFraction;
                             }
 
                             timingChannels[i].AppendData<double>(doubles, waveformWriteOptions.SaveFile);

@@ -665,16 +665,15 @@ namespace NationalInstruments.Tdms
                 {
                     throw ExceptionBuilder.NotEnoughCapacity();
                 }
-                // The array must really be a TdmsChannelGroup[] at run time. An
-                // ITdmsContainerObject[] with enough room is still rejected, because elements are
-                // written through the typed CopyTo.
+                // A TdmsChannelGroup[] at run time is filled through the typed CopyTo; any other
+                // array, such as an ITdmsContainerObject[], element by element, where an array
+                // that cannot hold a TdmsChannelGroup throws from SetValue.
                 TdmsChannelGroup[] typedArray =
                     array as TdmsChannelGroup[];
                 if (typedArray == null)
                 {
-                    throw ExceptionBuilderBase.TypedCollectionDoesNotSupportType(
-                        typeof(TdmsChannelGroup),
-                        array);
+                    ((ICollection)this).CopyTo(array, arrayIndex);
+                    return;
                 }
                 // Bounds were already checked above; the typed overload repeats the same checks
                 // under the re-entrant lock.

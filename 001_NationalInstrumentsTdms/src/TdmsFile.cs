@@ -388,8 +388,8 @@ namespace NationalInstruments.Tdms
                 FileInfo fi = new FileInfo(_path);
                 string fileName = fi.Name;
                 // The extension is stripped to give the initial group-free file name, for example
-                // "run1.tdms" gives "run1".
-                if( fileName.Contains(fi.Extension) )
+                // "run1.tdms" gives "run1"; a name without an extension stays whole.
+                if( fi.Extension.Length > 0 && fileName.Contains(fi.Extension) )
                     fileName = fileName.Substring(0, fileName.IndexOf(fi.Extension, StringComparison.OrdinalIgnoreCase));
 
                 _handle = FileOperations.CreateFile(_path, fileOptions, fileName, string.Empty, string.Empty, string.Empty);

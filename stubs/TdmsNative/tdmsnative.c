@@ -614,15 +614,13 @@ int TDMS_GetDataValuesEx(Obj *c, uint64_t first, size_t n, void *buf)
 
 /* ---- properties: the same eight functions for files, channel groups and channels ---- */
 
-/* Float values arrive as a double and are kept as float32; a string arrives as a char*[1]. */
+/* A value arrives in its stored width (Float as float32); a string arrives as a char*[1]. */
 static int pset(Obj *o, const char *name, uint32_t t, const void *v)
 {
     Prop *p = pfind(o, name);
-    float x;
     if (o->file->ro) return E_RO;
     if (!name || !v) return E_ARG;
     if (!tsz(t) || (p && p->type != t)) return E_TYPE;
-    if (t == 9) { x = (float)*(const double *)v; v = &x; }
     if (t == 32) v = *(char *const *)v;
     if (o->parent && t == 32 && !strcmp(name, "name") && strcmp(v, o->name)) {   /* the name property renames the object */
         if (kid(o->parent, v)) return E_EXISTS;

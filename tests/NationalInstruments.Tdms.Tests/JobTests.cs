@@ -1,5 +1,6 @@
 using System;
 using System.Buffers.Binary;
+using System.Collections.Generic;
 using System.ComponentModel;
 using System.IO;
 using System.Linq;
@@ -114,6 +115,7 @@ public class JobTests : TdmsTestBase
         Assert.True(groups.Contains(second));
         Assert.Equal(1, groups.IndexOf(second));
         Assert.Equal(0, file.GetChannelGroups().IndexOf(file.GetChannelGroup("first")));
+        Assert.Equal(groups.Cast<ITdmsContainerObject>(), new List<ITdmsContainerObject>(groups));
     }
 
     [Fact]
@@ -131,6 +133,7 @@ public class JobTests : TdmsTestBase
             TdmsChannelGroup group = file.GetChannelGroup("g");
             TdmsChannelCollection channels = group.GetChannels();
             Assert.Equal(types.Select(type => type.ToString()), channels.Select(channel => channel.Name));
+            Assert.Equal(channels.Cast<ITdmsContainerObject>(), new List<ITdmsContainerObject>(channels));
             foreach (TdmsDataType type in types)
             {
                 TdmsChannel channel = group.GetChannel(type.ToString());
@@ -236,6 +239,16 @@ public class JobTests : TdmsTestBase
         Assert.Equal(new[] { Time(9, 1UL << 62) }, back[1].GetPrecisionTimeStamps());
         Assert.Equal(new[] { ToDateTime(Time(0)), ToDateTime(Time(7)), ToDateTime(Time(8)) }, group.GetAnalogWaveform<double>(y1).GetTimeStamps());
         Assert.Equal("Time", t1.GetProperty("wf_xname").GetValue());
+
+        TdmsChannelGroup seconds = AddGroup(file, "seconds");
+        seconds.WaveformLayout = TdmsWaveformLayout.PairedTimeAndSampleChannels;
+        TdmsChannel s1 = AddChannel(seconds, "s1", TdmsDataType.Double), v1 = AddChannel(seconds, "v1", TdmsDataType.Double);
+        TdmsChannel s2 = AddChannel(seconds, "s2", TdmsDataType.Double), v2 = AddChannel(seconds, "v2", TdmsDataType.Double);
+        seconds.AppendAnalogWaveform(v1, Waveform(new[] { 1.0 }, Time(0, 1UL << 63)));
+        seconds.AppendAnalogWaveforms(new[] { v1, v2 }, new[] { Waveform(new[] { 2.0 }, Time(1, 1UL << 62)), Waveform(new[] { 3.0 }, Time(2, 1UL << 63)) });
+        double start = Time(0).WholeSeconds;
+        Assert.Equal(new[] { start + 0.5, start + 1.25 }, s1.GetData<double>());
+        Assert.Equal(new[] { start + 2.5 }, s2.GetData<double>());
     }
 
     [Fact]

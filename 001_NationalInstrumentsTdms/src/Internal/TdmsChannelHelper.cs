@@ -259,7 +259,7 @@ namespace NationalInstruments.Tdms.Internal
                 file,
                 name,
                 TdmsPropertyDataType.Float,
-                new Double[] { value });
+                new Single[] { value });
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
@@ -705,6 +705,13 @@ namespace NationalInstruments.Tdms.Internal
                 types,
                 valueHandles);
 
+            foreach (IntPtr intPtr in nameHandles)
+            {
+                // Name pointers were made on the managed side by StringArrayToAnsiIntPtrArray and
+                // are freed with FreeHGlobal, not the native routine, before the error check.
+                Marshal.FreeHGlobal(intPtr);
+            }
+
             ExceptionBuilder.CheckErrorAndThrow(error);
 
             values = TdmsDataConverter.IntPtrPropertyArrayToObjectArray(
@@ -717,13 +724,6 @@ namespace NationalInstruments.Tdms.Internal
                 // Value pointers were allocated by the native side, so they go back through
                 // TDMS_FreeMemory.
                 TdmsNativeMethods.TDMS_FreeMemory(valueHandles[i]);
-            }
-            foreach (IntPtr intPtr in nameHandles)
-            {
-                // Name pointers were made on the managed side by StringArrayToAnsiIntPtrArray and
-                // are freed with FreeHGlobal, not the native routine. If a call above throws,
-                // these are not freed.
-                Marshal.FreeHGlobal(intPtr);
             }
         }
 

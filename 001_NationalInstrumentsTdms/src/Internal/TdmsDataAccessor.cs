@@ -220,13 +220,19 @@ namespace NationalInstruments.Tdms.Internal
 			// The unmanaged buffer holds 'number' timestamp structs. For example, if the struct is
 			// 16 bytes, reading 10 values allocates 160 bytes.
 			IntPtr tdmsData = Marshal.AllocHGlobal((int)number * Marshal.SizeOf(typeof(TdmsTimestamp)));
-			int errorCode = TdmsNativeMethods.TDMS_GetDataValuesEx(channelHandle, offset, (UIntPtr)number, tdmsData);
-			ExceptionBuilder.CheckErrorAndThrow(errorCode);
-			// The conversion has to finish before FreeHGlobal, because the converter reads
-			// directly from the unmanaged buffer. The kind argument sets the DateTimeKind of the
-			// resulting values.
-			data = TdmsDataConverter.IntPtrToDateTimeArray(tdmsData, number, kind);
-			Marshal.FreeHGlobal(tdmsData);
+			try
+			{
+				int errorCode = TdmsNativeMethods.TDMS_GetDataValuesEx(channelHandle, offset, (UIntPtr)number, tdmsData);
+				ExceptionBuilder.CheckErrorAndThrow(errorCode);
+				// The conversion has to finish before FreeHGlobal, because the converter reads
+				// directly from the unmanaged buffer. The kind argument sets the DateTimeKind of the
+				// resulting values.
+				data = TdmsDataConverter.IntPtrToDateTimeArray(tdmsData, number, kind);
+			}
+			finally
+			{
+				Marshal.FreeHGlobal(tdmsData);
+			}
 		}
 
 		public static void GetDataValues(ChannelHandle channelHandle, UInt64 offset, uint number, DateTimeKind kind, out PrecisionDateTime[] data)
@@ -234,11 +240,17 @@ namespace NationalInstruments.Tdms.Internal
 			// Same layout as the DateTime overload: 'number' timestamp structs in one unmanaged
 			// block.
 			IntPtr tdmsData = Marshal.AllocHGlobal((int)number * Marshal.SizeOf(typeof(TdmsTimestamp)));
-			int errorCode = TdmsNativeMethods.TDMS_GetDataValuesEx(channelHandle, offset, (UIntPtr)number, tdmsData);
-			ExceptionBuilder.CheckErrorAndThrow(errorCode);
-			// Converted before the buffer is freed, for the same reason as the DateTime overload.
-			data = TdmsDataConverter.IntPtrToPrecisionDateTimeArray(tdmsData, number, kind);
-			Marshal.FreeHGlobal(tdmsData);
+			try
+			{
+				int errorCode = TdmsNativeMethods.TDMS_GetDataValuesEx(channelHandle, offset, (UIntPtr)number, tdmsData);
+				ExceptionBuilder.CheckErrorAndThrow(errorCode);
+				// Converted before the buffer is freed, for the same reason as the DateTime overload.
+				data = TdmsDataConverter.IntPtrToPrecisionDateTimeArray(tdmsData, number, kind);
+			}
+			finally
+			{
+				Marshal.FreeHGlobal(tdmsData);
+			}
 		}
 
 		//
@@ -300,7 +312,7 @@ namespace NationalInstruments.Tdms.Internal
 			else if (type == typeof(float))
 			{
 				float property = (float)data;
-				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Float, new double[] { property });
+				int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Float, new float[] { property });
 				ExceptionBuilder.CheckErrorAndThrow(errorCode);
 			}
 			else if (type == typeof(double))
@@ -392,7 +404,7 @@ namespace NationalInstruments.Tdms.Internal
 
 		public static void SetChannelProperty(ChannelHandle channelHandle, string propertyName, float property)
 		{
-			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Float, new double[] { property });
+			int errorCode = TdmsNativeMethods.TDMS_SetChannelProperty(channelHandle, propertyName, TdmsPropertyDataType.Float, new float[] { property });
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 		}
 
@@ -738,15 +750,15 @@ namespace NationalInstruments.Tdms.Internal
 			IntPtr[] names = TdmsDataConverter.StringArrayToAnsiIntPtrArray(propertyNames);
 
 			int errorCode = TdmsNativeMethods.TDMS_GetChannelPropertiesInternal(channelHandle, (UIntPtr)numProperties, names, propertyTypes, dataPtr);
+			foreach (IntPtr objPtr in names)
+				Marshal.FreeHGlobal(objPtr);
 			ExceptionBuilder.CheckErrorAndThrow(errorCode);
 
-			// Values are converted before either set of unmanaged memory is freed.
+			// The names were freed once the call returned; values are converted before theirs are.
 			data = TdmsDataConverter.IntPtrPropertyArrayToObjectArray(dataPtr, propertyTypes, kind);
 			int i;
 			for (i = 0; i < numProperties; i++)
 				TdmsNativeMethods.TDMS_FreeMemory(dataPtr[i]);
-			foreach (IntPtr objPtr in names)
-				Marshal.FreeHGlobal(objPtr);
 		}
 
 		// Converts the data type and endianness to the combined format provided by TDM Streaming; returns whether a conversion was necessary.

@@ -16,6 +16,11 @@ namespace NationalInstruments.Tdms.Internal
         internal const double SecondsPerDateTimeTick = 1e-7;
 
         /// <summary>
+        /// Length in seconds of one unit (2^-64 s) of a PrecisionDateTime's fractional seconds.
+        /// </summary>
+        internal const double SecondsPerFraction = 1.0 / 18446744073709551616.0;
+
+        /// <summary>
         /// A TdmsTimestamp counts whole seconds (SignedValue) from 1904-01-01 00:00 UTC and the
         /// fraction of a second (UnsignedValue) in units of 2^-64 s. One DateTime tick is 2^64 / 10^7
         /// of those units.

@@ -158,8 +158,9 @@ namespace NationalInstruments.Tdms.Internal
         /// </value>
         public override bool IsInvalid
         {
-            // A zero pointer means the handle was never opened or has already been closed.
-            get { return handle == IntPtr.Zero; }
+            // A zero pointer means the handle was never opened or has already been released; a
+            // handle closed by FileOperations.CloseFile is marked closed.
+            get { return handle == IntPtr.Zero || IsClosed; }
         }
 
         /// <summary>
@@ -267,9 +268,14 @@ namespace NationalInstruments.Tdms.Internal
         /// <param name="file">The SafeHandle for the TdmsFile.</param>
         public static void CloseFile(FileHandle file)
         {
-            // This closes the file through the SafeHandle without clearing it. The wrapper still
-            // holds the pointer, and its own release later calls TDMS_CloseFile again.
-            int status = TdmsNativeMethods.TDMS_CloseFile(file);
+            // The handle is marked closed under the release lock, so neither its own release nor a
+            // group's release passes the freed pointer to the library again.
+            int status;
+            lock (SyncLock.SyncRoot)
+            {
+                status = TdmsNativeMethods.TDMS_CloseFile(file);
+                file.SetHandleAsInvalid();
+            }
             ExceptionBuilder.CheckErrorAndThrow(status);
         }
 
@@ -607,7 +613,7 @@ namespace NationalInstruments.Tdms.Internal
         {
             int status = TdmsNativeMethods.TDMS_SetFileProperty(file, propName,
                                                         TdmsPropertyDataType.Float,
-                                                        new Double[1] { val });
+                                                        new Single[1] { val });
             ExceptionBuilder.CheckErrorAndThrow(status);
         }
 
@@ -1158,6 +1164,12 @@ namespace NationalInstruments.Tdms.Internal
                                                         (UIntPtr)propCount, 
                                                         ptrPropNames, dataTypes, 
                                                         propValues);
+
+            // Free up those allocated IntPtr items.
+            foreach (IntPtr propHandle in ptrPropNames)
+            {
+                Marshal.FreeHGlobal(propHandle);
+            }
             ExceptionBuilder.CheckErrorAndThrow(status);
 
             values = TdmsDataConverter.IntPtrPropertyArrayToObjectArray(propValues,
@@ -1168,12 +1180,6 @@ namespace NationalInstruments.Tdms.Internal
             for (int i = 0; i < propCount; i++)
             {
                 TdmsNativeMethods.TDMS_FreeMemory(propValues[i]);
-            }
-
-            // Free up those allocated IntPtr items.
-            foreach (IntPtr propHandle in ptrPropNames)
-            {
-                Marshal.FreeHGlobal(propHandle);
             }
         }
     }

@@ -84,6 +84,8 @@ namespace NationalInstruments.Tdms.Internal
         [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
         public static extern int TDMS_SetFileProperty(FileHandle file, string name, TdmsPropertyDataType dataType, ulong[] value);
         [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
+        public static extern int TDMS_SetFileProperty(FileHandle file, string name, TdmsPropertyDataType dataType, float[] value);
+        [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
         public static extern int TDMS_SetFileProperty(FileHandle file, string name, TdmsPropertyDataType dataType, double[] value);
         [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
         public static extern int TDMS_SetFileProperty(FileHandle file, string name, TdmsPropertyDataType dataType, string[] value);
@@ -144,6 +146,8 @@ namespace NationalInstruments.Tdms.Internal
         [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
         public static extern int TDMS_SetChannelGroupProperty(ChannelGroupHandle group, string name, TdmsPropertyDataType dataType, ulong[] value);
         [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
+        public static extern int TDMS_SetChannelGroupProperty(ChannelGroupHandle group, string name, TdmsPropertyDataType dataType, float[] value);
+        [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
         public static extern int TDMS_SetChannelGroupProperty(ChannelGroupHandle group, string name, TdmsPropertyDataType dataType, double[] value);
         [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
         public static extern int TDMS_SetChannelGroupProperty(ChannelGroupHandle group, string name, TdmsPropertyDataType dataType, string[] value);
@@ -203,6 +207,8 @@ namespace NationalInstruments.Tdms.Internal
         public static extern int TDMS_SetChannelProperty(ChannelHandle channel, string name, TdmsPropertyDataType dataType, long[] value);
         [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
         public static extern int TDMS_SetChannelProperty(ChannelHandle channel, string name, TdmsPropertyDataType dataType, ulong[] value);
+        [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
+        public static extern int TDMS_SetChannelProperty(ChannelHandle channel, string name, TdmsPropertyDataType dataType, float[] value);
         [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
         public static extern int TDMS_SetChannelProperty(ChannelHandle channel, string name, TdmsPropertyDataType dataType, double[] value);
         [DllImport(LibraryName, CallingConvention = Cdecl, CharSet = Ansi)]
