@@ -17,6 +17,9 @@ Partial Public Class ELVITRO840_Form1
     Private status_svr2 As Int16
     Private status_svr3 As Int16
     Private status_svr4 As Int16
+    Private status_svr5 As Int16
+    Private status_svr7 As Int16
+    Private status_svr8 As Int16
 
 
 #Region "Basic_Setting_INFO"
@@ -227,10 +230,12 @@ Partial Public Class ELVITRO840_Form1
         ' becomes 5000, and 100 and 300 become 2500 and 7500.
         x_cal = x_cal * Coefficient_unit_W(ch) / Electrical_Parameter_X_Nominal_W(ch)
         ' A point is stored only if it lies within -32000 to 32000. Otherwise a message is shown
-        ' and that point's stored setting is left as it was.
+        ' and Integer.MaxValue is stored, which Button101_Click_1 refuses as out of range.
         check = Check_Single_to_Integer(x_cal)
         If check = True Then
             Electrical_Parameter_X_Setting_W(ch, 0) = x_cal
+        Else
+            Electrical_Parameter_X_Setting_W(ch, 0) = Integer.MaxValue
         End If
 
         If CheckBox101.Checked = True Then
@@ -239,6 +244,8 @@ Partial Public Class ELVITRO840_Form1
             check = Check_Single_to_Integer(x_cal)
             If check = True Then
                 Electrical_Parameter_X_Setting_W(ch, 1) = x_cal
+            Else
+                Electrical_Parameter_X_Setting_W(ch, 1) = Integer.MaxValue
             End If
         Else
             ' 32000 marks the middle point as unused when CheckBox101 is clear, and x1 is ignored.
@@ -250,6 +257,8 @@ Partial Public Class ELVITRO840_Form1
         check = Check_Single_to_Integer(x_cal)
         If check = True Then
             Electrical_Parameter_X_Setting_W(ch, 2) = x_cal
+        Else
+            Electrical_Parameter_X_Setting_W(ch, 2) = Integer.MaxValue
         End If
     End Sub
     ''' <summary>

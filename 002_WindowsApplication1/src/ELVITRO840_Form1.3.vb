@@ -160,8 +160,8 @@ Partial Public Class ELVITRO840_Form1
         status_svr2 = m_svr2.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 30, 30, CUShort(50))
         status_svr3 = m_svr3.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 60, 30, CUShort(50))
         status_svr4 = m_svr4.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 90, 30, CUShort(50))
-        status_svr4 = m_svr5.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 120, 30, CUShort(50))
-        status_svr4 = m_svr7.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 180, 30, CUShort(50))
-        status_svr4 = m_svr8.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 210, 30, CUShort(50))
+        status_svr5 = m_svr5.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 120, 30, CUShort(50))
+        status_svr7 = m_svr7.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 180, 30, CUShort(50))
+        status_svr8 = m_svr8.CreateRequest(ID_MODBUS, FunctionCode.rfHoldingRegisters, 210, 30, CUShort(50))
     End Sub
 End Class

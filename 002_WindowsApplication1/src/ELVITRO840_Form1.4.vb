@@ -22,9 +22,12 @@ Partial Public Class ELVITRO840_Form1
         Meter_Range_define()
         Label346.Text = SW_Version.ToString("N2")
         Label357.Text = DateTime.Now.ToString
-        Dim password_unlock_Led As Boolean
+        ' The previous error code and the LED state are kept from tick to tick, so the LEDs
+        ' toggle each time the error code changes.
+        Static password_unlock_Led As Boolean
 
-        Dim error_code, pre_error_code As UInt16
+        Dim error_code As UInt16
+        Static pre_error_code As UInt16
 
         ' Label400 shows "0" on every tick.
         Dim timer_count As String = CStr(0)

@@ -257,8 +257,9 @@ Inherits System.Windows.Forms.Form
     End Sub
 
     ''' <summary>
-    ''' The new address is sent to unit 250, not the current ID_MODBUS. Afterwards the local ID,
-    ''' both up/down boxes and the poll setup take the new address, so later commands go there.
+    ''' The new address is sent to unit 250, not the current ID_MODBUS. Once the meter has taken
+    ''' it, the local ID, both up/down boxes and the poll setup take the new address, so later
+    ''' commands go there.
     ''' </summary>
     Private Sub Button22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
         Dim ID_MODBUS_NEW As UInt16
@@ -267,10 +268,12 @@ Inherits System.Windows.Forms.Form
         If ((ID_MODBUS_NEW >= 1) And (ID_MODBUS_NEW <= &HF7)) Then
             m_svr1.Register(0) = ID_MODBUS_NEW
             status_1 = m_svr1.PresetSingleRegister(CUShort(&HFA), CUShort(9))
-            ID_MODBUS = ID_MODBUS_NEW
-            NumericUpDown1.Value = ID_MODBUS
-            NumericUpDown2.Value = ID_MODBUS
-            poll_define()
+            If status_1 Then
+                ID_MODBUS = ID_MODBUS_NEW
+                NumericUpDown1.Value = ID_MODBUS
+                NumericUpDown2.Value = ID_MODBUS
+                poll_define()
+            End If
 
 
 

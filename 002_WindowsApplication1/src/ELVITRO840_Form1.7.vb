@@ -173,15 +173,15 @@ Partial Public Class ELVITRO840_Form1
     Private Sub Button47_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button47.Click
         ' The text is compared numerically with each stored password, so "0012" matches 12. The
         ' order matters: if two passwords are equal, the first match wins. A match sets only its
-        ' own flag and leaves the other flags as they were, while a miss clears all three.
-        ' Non-numeric text throws InvalidCastException.
-        If MaskedTextBox1.Text = Password_Supervisor Then
+        ' own flag and leaves the other flags as they were, while a miss clears all three. The
+        ' mask takes digits only, and an empty box is a miss.
+        If MaskedTextBox1.Text <> "" AndAlso MaskedTextBox1.Text = Password_Supervisor Then
             Password_Supervisor_check = True
             MsgBox(" Now you can edit Parameter Setting ", MsgBoxStyle.OkOnly)
-        ElseIf MaskedTextBox1.Text = Password_Calibration Then
+        ElseIf MaskedTextBox1.Text <> "" AndAlso MaskedTextBox1.Text = Password_Calibration Then
             Password_Calibration_check = True
             MsgBox(" Now you can edit calibration ", MsgBoxStyle.OkOnly)
-        ElseIf MaskedTextBox1.Text = Password Then
+        ElseIf MaskedTextBox1.Text <> "" AndAlso MaskedTextBox1.Text = Password Then
             Password_check = True
             MsgBox("Now you can edit Analog Output SPAN setting ", MsgBoxStyle.OkOnly)
         Else
@@ -215,6 +215,7 @@ Partial Public Class ELVITRO840_Form1
                 If status_1 Then
                     MsgBox("Password Change Successfuly ", MsgBoxStyle.OkOnly)
                     Beep()
+                    Change_Password_Function = True
                 End If
             Else
                 MsgBox("The new password is out of range,Please type new password range between 0000 to 9999, password does'nt change", MsgBoxStyle.Critical)

@@ -146,10 +146,10 @@ Partial Public Class ELVITRO840_Form1
 
     Private Sub Button63_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button63.Click
 
-        Dim Data_Code As UInt32
-        ' Non-numeric or negative text throws on this implicit conversion before the range check
-        ' runs.
-        Data_Code = TextBox13.Text
+        Dim Data_Code As Double
+        ' Val reads empty or non-numeric text as 0, so it and negative text get the range
+        ' message.
+        Data_Code = Val(TextBox13.Text)
         ' Accepts 1 to 9912 inclusive and writes the value to address 6. Anything else is not
         ' sent.
         If (Data_Code >= &H1 And Data_Code <= 9912) Then
@@ -163,8 +163,8 @@ Partial Public Class ELVITRO840_Form1
     End Sub
 
     Private Sub Button64_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button64.Click
-        Dim Serial_number As UInt32
-        Serial_number = TextBox14.Text
+        Dim Serial_number As Double
+        Serial_number = Val(TextBox14.Text)
         ' Accepts 1 to 9999 inclusive and writes the value to address 7.
         If (Serial_number >= &H1 And Serial_number <= 9999) Then
             m_svr1.Register(0) = Serial_number

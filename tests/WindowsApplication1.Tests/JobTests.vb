@@ -20,6 +20,13 @@ Public Class JobTests
                 Assert.Equal(63.5, W.Meter1.Value, 3)
                 Assert.True(W.Led1.Value)
                 Assert.False(W.Led8.Value)
+                Dim meter As New mbpoll.Document()
+                meter.Register(0) = 3 : meter.PresetSingleRegister(250, 4) : Tick()
+                Dim lit As Boolean = W.Led10.Value
+                Tick()
+                Assert.Equal(lit, W.Led10.Value)
+                meter.Register(0) = 5 : meter.PresetSingleRegister(250, 4) : Tick()
+                Assert.NotEqual(lit, W.Led10.Value)
             End Sub)
     End Sub
 
@@ -45,6 +52,7 @@ Public Class JobTests
                 Assert.False(W.GroupBox13.Enabled)
                 Assert.Equal("Now you can edit calibration", LogIn(Calibration))
                 Assert.True(W.GroupBox13.Enabled AndAlso W.GroupBox15.Enabled AndAlso W.GroupBox8.Enabled)
+                Assert.Equal("Wrong Password", LogIn(""))
                 Assert.Equal("Wrong Password", LogIn("1111"))
                 Assert.False(W.GroupBox8.Enabled OrElse W.GroupBox13.Enabled OrElse W.Button48.Enabled)
                 LogIn(Calibration)
@@ -198,8 +206,13 @@ Public Class JobTests
                 Type(W.TextBox14, "4321") : Click(W.Button64)
                 Type(W.TextBox13, "9913") : Click(W.Button63)
                 Type(W.TextBox14, "0") : Click(W.Button64)
+                For Each entry In {"", "x", "-5"}
+                    Type(W.TextBox13, entry) : Click(W.Button63)
+                    Type(W.TextBox14, entry) : Click(W.Button64)
+                Next
                 Assert.Equal({2512, 4321}, {Reg(6), Reg(7)})
-                Assert.Equal({"Please Type Date Code Between 0001 to 9912", "Please Type Seial Number Between 0001 to 9999"}, Boxes)
+                Dim ranges = {"Please Type Date Code Between 0001 to 9912", "Please Type Seial Number Between 0001 to 9999"}
+                Assert.Equal(Enumerable.Range(0, 8).Select(Function(k) ranges(k Mod 2)), Boxes)
                 Tick()
                 Assert.Equal({"2512", "4321"}, {W.Label141.Text, W.Label168.Text})
             End Sub)
