@@ -17,16 +17,16 @@ namespace NationalInstruments.Tdms
         private const string NameProperty = "name";
 
         /// <summary>
-        /// Holds the name given to the public constructor, or the full name passed by an internal
+        /// Holds the name given to the public constructor, or the name passed by an internal
         /// constructor. It is also what Name returns and the key used for every read and write
         /// against the file handle.
         /// </summary>
-        private string _fullName = string.Empty;
+        private string _name = string.Empty;
         /// <summary>
         /// Set only when the property becomes a member; FullName passes it to
         /// CreatePropertyFullName as the first segment.
         /// </summary>
-        private string _name = string.Empty;
+        private string _path = string.Empty;
         private ITdmsContainerObject _container;
         /// <summary>
         /// Chooses which handle family and helper class every read, write and name build uses. It
@@ -124,7 +124,7 @@ namespace NationalInstruments.Tdms
             
                 // No scope or container is recorded, so this object stays unattached until one of
                 // the Save methods is called.
-                _fullName = name;
+                _name = name;
                 _dataType = tdmsPropertyDataType;
                 _value = value;
             }
@@ -135,47 +135,47 @@ namespace NationalInstruments.Tdms
         /// file by name, and the instance is marked as a member at once, so it can never be saved
         /// again.
         /// </summary>
-        internal TdmsProperty(string propertyName, TdmsFile tdmsFile, string fullName)
+        internal TdmsProperty(string path, TdmsFile tdmsFile, string name)
         {
-            Initialize(propertyName, tdmsFile, fullName);
+            Initialize(path, tdmsFile, name);
             _scope = PropertyOwnerKind.File;
-            _dataType = FileOperations.GetFilePropertyType(tdmsFile.Handle, _fullName);
+            _dataType = FileOperations.GetFilePropertyType(tdmsFile.Handle, _name);
         }
 
         /// <summary>
         /// Same as above, but the caller already knows the type, which skips the native lookup.
         /// </summary>
-        internal TdmsProperty(string propertyName, TdmsFile tdmsFile, string fullName, TdmsPropertyDataType dataType)
+        internal TdmsProperty(string path, TdmsFile tdmsFile, string name, TdmsPropertyDataType dataType)
         {
-            Initialize(propertyName, tdmsFile, fullName);
+            Initialize(path, tdmsFile, name);
             _scope = PropertyOwnerKind.File;
             _dataType = dataType;
         }
 
-        internal TdmsProperty(string propertyName, TdmsChannelGroup tdmsChannelGroup, string fullName)
+        internal TdmsProperty(string path, TdmsChannelGroup tdmsChannelGroup, string name)
         {
-            Initialize(propertyName, tdmsChannelGroup, fullName);
+            Initialize(path, tdmsChannelGroup, name);
             _scope = PropertyOwnerKind.ChannelGroup;
-            _dataType = TdmsChannelHelper.GetChannelGroupPropertyType(tdmsChannelGroup.Handle, _fullName);
+            _dataType = TdmsChannelHelper.GetChannelGroupPropertyType(tdmsChannelGroup.Handle, _name);
         }
 
-        internal TdmsProperty(string propertyName, TdmsChannelGroup tdmsChannelGroup, string fullName, TdmsPropertyDataType dataType)
+        internal TdmsProperty(string path, TdmsChannelGroup tdmsChannelGroup, string name, TdmsPropertyDataType dataType)
         {
-            Initialize(propertyName, tdmsChannelGroup, fullName);
+            Initialize(path, tdmsChannelGroup, name);
             _scope = PropertyOwnerKind.ChannelGroup;
             _dataType = dataType;
         }
 
-        internal TdmsProperty(string propertyName, TdmsChannel tdmsChannel, string fullName)
+        internal TdmsProperty(string path, TdmsChannel tdmsChannel, string name)
         {
-            Initialize(propertyName, tdmsChannel, fullName);
+            Initialize(path, tdmsChannel, name);
             _scope = PropertyOwnerKind.Channel;
-            _dataType = TdmsDataAccessor.GetChannelPropertyType(tdmsChannel.Handle, _fullName);
+            _dataType = TdmsDataAccessor.GetChannelPropertyType(tdmsChannel.Handle, _name);
         }
 
-        internal TdmsProperty(string propertyName, TdmsChannel tdmsChannel, string fullName, TdmsPropertyDataType dataType)
+        internal TdmsProperty(string path, TdmsChannel tdmsChannel, string name, TdmsPropertyDataType dataType)
         {
-            Initialize(propertyName, tdmsChannel, fullName);
+            Initialize(path, tdmsChannel, name);
             _scope = PropertyOwnerKind.Channel;
             _dataType = dataType;
         }
@@ -187,72 +187,72 @@ namespace NationalInstruments.Tdms
         /// runs first and throws if the property is already a member, so a property belongs to at
         /// most one owner.
         /// </summary>
-        internal void SaveToFile(string propertyName, TdmsFile tdmsFile)
+        internal void SaveToFile(string path, TdmsFile tdmsFile)
         {
-            Initialize(propertyName, tdmsFile);
+            Initialize(path, tdmsFile);
             _scope = PropertyOwnerKind.File;
             // GetDataType needs _isMember, so it has to come after Initialize.
             Type type = GetDataType();
 
-            FileOperations.SetFileProperty(tdmsFile.Handle, _fullName, type, _value);
+            FileOperations.SetFileProperty(tdmsFile.Handle, _name, type, _value);
             // Tells the file that its properties changed once the native write returns.
             tdmsFile.AutoSaveIfEnabled();
         }
 
-        internal void SaveToChannelGroup(string propertyName, TdmsChannelGroup tdmsChannelGroup)
+        internal void SaveToChannelGroup(string path, TdmsChannelGroup tdmsChannelGroup)
         {
-            Initialize(propertyName, tdmsChannelGroup);
+            Initialize(path, tdmsChannelGroup);
             _scope = PropertyOwnerKind.ChannelGroup;
             Type type = GetDataType();
 
-            TdmsChannelHelper.SetPropertyUntyped(tdmsChannelGroup.Handle, _fullName, type, _value);
+            TdmsChannelHelper.SetPropertyUntyped(tdmsChannelGroup.Handle, _name, type, _value);
             tdmsChannelGroup.FlushParentFile();
         }
 
-        internal void SaveToChannel(string propertyName, TdmsChannel tdmsChannel)
+        internal void SaveToChannel(string path, TdmsChannel tdmsChannel)
         {
-            Initialize(propertyName, tdmsChannel);
+            Initialize(path, tdmsChannel);
             _scope = PropertyOwnerKind.Channel;
             Type type = GetDataType();
 
-            TdmsDataAccessor.SetPropertyValue(tdmsChannel.Handle, _fullName, type, _value);
+            TdmsDataAccessor.SetPropertyValue(tdmsChannel.Handle, _name, type, _value);
             // For channels, the owning group is refreshed instead of the channel being notified.
             tdmsChannel.RefreshGroup();
         }
 
         /// <summary>
         /// Used by the loading constructors. It skips the already-member check because these
-        /// objects are new, and it overwrites _fullName with the stored name.
+        /// objects are new, and it overwrites _name with the stored name.
         /// </summary>
-        private void Initialize(string name, ITdmsContainerObject parent, string fullName)
+        private void Initialize(string path, ITdmsContainerObject parent, string name)
         {
-            _name = name;
+            _path = path;
             _container = parent;
-            _fullName = fullName;
+            _name = name;
             _isMember = true;
         }
 
-        private void Initialize(string name, ITdmsContainerObject parent, string fullName, TdmsPropertyDataType dataType)
+        private void Initialize(string path, ITdmsContainerObject parent, string name, TdmsPropertyDataType dataType)
         {
-            _name = name;
+            _path = path;
             _container = parent;
-            _fullName = fullName;
+            _name = name;
             _dataType = dataType;
             _isMember = true;
         }
 
         /// <summary>
-        /// Used by the Save methods. _fullName keeps the name from the public constructor, while
-        /// the propertyName argument only sets _name.
+        /// Used by the Save methods. _name keeps the name from the public constructor, while
+        /// the path argument only sets _path.
         /// </summary>
-        private void Initialize(string name, ITdmsContainerObject parent)
+        private void Initialize(string path, ITdmsContainerObject parent)
         {
             if (_isMember)
             {
                 throw ExceptionBuilder.PropertyAlreadyMember();
             }
 
-            _name = name;
+            _path = path;
             _container = parent;
             _isMember = true;
         }
@@ -282,7 +282,7 @@ namespace NationalInstruments.Tdms
                 switch (_scope)
                 {
                     case PropertyOwnerKind.File:
-                        name = TdmsDataConverter.CreatePropertyFullName(_name, name);
+                        name = TdmsDataConverter.CreatePropertyFullName(_path, name);
                         break;
                     case PropertyOwnerKind.ChannelGroup:
 					{
@@ -294,7 +294,7 @@ namespace NationalInstruments.Tdms
 						{
 							TdmsChannelHelper.GetStringProperty(tdmsChannelGroup.Handle, NameProperty, out channelGroupName);
 						}
-						name = TdmsDataConverter.CreatePropertyFullName(_name, channelGroupName, name);
+						name = TdmsDataConverter.CreatePropertyFullName(_path, channelGroupName, name);
                         break;
 					}
                     case PropertyOwnerKind.Channel:
@@ -311,7 +311,7 @@ namespace NationalInstruments.Tdms
 						{
 							TdmsDataAccessor.GetChannelProperty(tdmsChannel.Handle, NameProperty, out channelName);
 						}
-						name = TdmsDataConverter.CreatePropertyFullName(_name, channelGroupName, channelName, name);
+						name = TdmsDataConverter.CreatePropertyFullName(_path, channelGroupName, channelName, name);
                         break;
 					}
                 }
@@ -342,9 +342,9 @@ namespace NationalInstruments.Tdms
         {
             get
             {
-                // Returns the stored full name, not _name, and it is available even before the
+                // Returns the stored name, not FullName, and it is available even before the
                 // property is attached.
-                return _fullName;
+                return _name;
             }
         }
 
@@ -602,17 +602,17 @@ namespace NationalInstruments.Tdms
                 {
                     case PropertyOwnerKind.File:
                         TdmsFile tdmsFile = (TdmsFile)_container;
-                        FileOperations.SetFileProperty(tdmsFile.Handle, _fullName, type, value);
+                        FileOperations.SetFileProperty(tdmsFile.Handle, _name, type, value);
                         tdmsFile.AutoSaveIfEnabled();
                         break;
                     case PropertyOwnerKind.ChannelGroup:
                         TdmsChannelGroup tdmsChannelGroup = (TdmsChannelGroup)_container;
-                        TdmsChannelHelper.SetPropertyUntyped(tdmsChannelGroup.Handle, _fullName, type, value);
+                        TdmsChannelHelper.SetPropertyUntyped(tdmsChannelGroup.Handle, _name, type, value);
                         tdmsChannelGroup.FlushParentFile();
                         break;
                     case PropertyOwnerKind.Channel:
                         TdmsChannel tdmsChannel = (TdmsChannel)_container;
-                        TdmsDataAccessor.SetPropertyValue(tdmsChannel.Handle, _fullName, type, value);
+                        TdmsDataAccessor.SetPropertyValue(tdmsChannel.Handle, _name, type, value);
                         tdmsChannel.RefreshGroup();
                         break;
                 }
@@ -645,7 +645,7 @@ namespace NationalInstruments.Tdms
                             CultureInfo.InvariantCulture,
                             "{0}: Name={1}, Value={2}",
                             GetType().Name,
-                            _fullName,
+                            _name,
                             _value);
                     return result;
                 }
@@ -676,15 +676,15 @@ namespace NationalInstruments.Tdms
             {
                 case PropertyOwnerKind.File:
                     TdmsFile tdmsFile = (TdmsFile)_container;
-                    FileOperations.GetFileProperty(tdmsFile.Handle, _fullName, type, tdmsFile.DateTimeKind, out value);
+                    FileOperations.GetFileProperty(tdmsFile.Handle, _name, type, tdmsFile.DateTimeKind, out value);
                     break;
                 case PropertyOwnerKind.ChannelGroup:
                     TdmsChannelGroup tdmsChannelGroup = (TdmsChannelGroup)_container;
-                    TdmsChannelHelper.GetPropertyUntyped(tdmsChannelGroup.Handle, _fullName, type, tdmsChannelGroup.Parent.DateTimeKind, out value);
+                    TdmsChannelHelper.GetPropertyUntyped(tdmsChannelGroup.Handle, _name, type, tdmsChannelGroup.Parent.DateTimeKind, out value);
                     break;
                 case PropertyOwnerKind.Channel:
                     TdmsChannel tdmsChannel = (TdmsChannel)_container;
-                    TdmsDataAccessor.GetPropertyValue(tdmsChannel.Handle, _fullName, type, tdmsChannel.Parent.Parent.DateTimeKind, out value);
+                    TdmsDataAccessor.GetPropertyValue(tdmsChannel.Handle, _name, type, tdmsChannel.Parent.Parent.DateTimeKind, out value);
                     break;
             }
             // Returns null for an unrecognized scope, because no branch runs.
@@ -695,8 +695,7 @@ namespace NationalInstruments.Tdms
         /// <param name="dataType">Constructor of property was initialized with.</param>
         private static void ValidateTypes(Type type, TdmsPropertyDataType dataType)
         {
-            TdmsPropertyDataType dataType2 = dataType;
-            switch (dataType2)
+            switch (dataType)
             {
                 case TdmsPropertyDataType.Int8:
                     if (type != typeof(sbyte))

@@ -37,7 +37,7 @@ internal static class Unlicensed
 
     public static TdmsProperty Property(string name, TdmsPropertyDataType dataType, object value)
     {
-        return Make<TdmsProperty>("_fullName", name, "_name", "", "_dataType", dataType, "_value", value);
+        return Make<TdmsProperty>("_name", name, "_path", "", "_dataType", dataType, "_value", value);
     }
 
     private static object Cache(object owner)
