@@ -16,7 +16,7 @@ namespace NationalInstruments.Tdms
         // Initialize the sync root.
         private static readonly object s_syncRoot = new object();
         private TdmsChannelGroup m_channelGroup;
-        private string m_fileHandle = string.Empty;
+        private string m_filePath = string.Empty;
         private List<TdmsChannel> m_innerChannelList = new List<TdmsChannel>();
 
         /// <summary>
@@ -24,20 +24,20 @@ namespace NationalInstruments.Tdms
         /// through Add. Each channel is linked to the one loaded just before it, so the first
         /// channel has no link and the order of the handle array decides the chain.
         /// </summary>
-        internal TdmsChannelCollection(string fileHandle, TdmsChannelGroup channelGroup)
+        internal TdmsChannelCollection(string filePath, TdmsChannelGroup channelGroup)
         {
-            m_fileHandle = fileHandle;
+            m_filePath = filePath;
             m_channelGroup = channelGroup;
 
             ChannelHandle[] channelHandles = TdmsChannelHelper.GetChannels(m_channelGroup.Handle);
             TdmsChannel previousChannel = null;
             for (int index = 0; index < channelHandles.Length; index++)
             {
-                // All channels share the collection's file handle and group, so they resolve
+                // All channels share the collection's file path and group, so they resolve
                 // against the same open file.
-                TdmsChannel channel = new TdmsChannel(m_fileHandle, m_channelGroup, channelHandles[index]);
+                TdmsChannel channel = new TdmsChannel(m_filePath, m_channelGroup, channelHandles[index]);
                 // InternalAdd skips the lock, the null check and AttachToGroup that Add performs;
-                // the channels built here already carry the file handle and group.
+                // the channels built here already carry the file path and group.
                 InternalAdd(channel);
 
                 // The first channel has nothing before it, so only channels from the second one on
@@ -131,7 +131,7 @@ namespace NationalInstruments.Tdms
 
                 // The channel is bound to this collection's file and group before it joins the
                 // list, so a channel is never visible here while still bound elsewhere.
-                value.AttachToGroup(m_fileHandle, m_channelGroup);
+                value.AttachToGroup(m_filePath, m_channelGroup);
                 m_innerChannelList.Add(value);
 
                 // The new item is the last slot of the inner list.

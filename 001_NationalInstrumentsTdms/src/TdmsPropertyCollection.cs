@@ -72,15 +72,15 @@ namespace NationalInstruments.Tdms
             }
         }
 
-        internal TdmsPropertyCollection(string groupName, TdmsFile parentFile)
+        internal TdmsPropertyCollection(string path, TdmsFile parentFile)
         {
-            m_groupName = groupName;
+            m_path = path;
             m_parent = parentFile;
             // The owner kind chosen here decides which cast and which native call Add and
             // GetValues use, so it must match the type of parentFile.
-            m_groupType = PropertyOwnerKind.File;
+            m_ownerKind = PropertyOwnerKind.File;
 
-            // Create a strongly-typed collection of properties based on this group type
+            // Create a strongly-typed collection of properties based on this owner kind
             string[] propertyNames;
             TdmsPropertyDataType[] propertyDataTypes;
             FileOperations.GetAllFilePropertyNames(parentFile.Handle, out propertyNames, out propertyDataTypes);
@@ -91,7 +91,7 @@ namespace NationalInstruments.Tdms
                 // key.
                 if (!m_namePropertyHash.ContainsKey(propertyNames[i]))
                 {
-                    TdmsProperty property = new TdmsProperty(m_groupName, parentFile, propertyNames[i], propertyDataTypes[i]);
+                    TdmsProperty property = new TdmsProperty(m_path, parentFile, propertyNames[i], propertyDataTypes[i]);
 
                     // use private shortcut to avoid un-necessary checks
                     AddInternal(property);
@@ -99,13 +99,13 @@ namespace NationalInstruments.Tdms
             }
         }
 
-        internal TdmsPropertyCollection(string groupName, TdmsChannelGroup parentGroup)
+        internal TdmsPropertyCollection(string path, TdmsChannelGroup parentGroup)
         {
-            m_groupName = groupName;
+            m_path = path;
             m_parent = parentGroup;
-            m_groupType = PropertyOwnerKind.ChannelGroup;
+            m_ownerKind = PropertyOwnerKind.ChannelGroup;
 
-            // Create a strongly-typed collection of properties based on this group type
+            // Create a strongly-typed collection of properties based on this owner kind
             string[] propertyNames;
             TdmsPropertyDataType[] propertyDataTypes;
             TdmsChannelHelper.GetAllChannelGroupPropertyNamesAndTypes(parentGroup.Handle, out propertyNames,
@@ -116,7 +116,7 @@ namespace NationalInstruments.Tdms
                 // the dictionary never sees a duplicate key.
                 if (!m_namePropertyHash.ContainsKey(propertyNames[i]))
                 {
-                    TdmsProperty prop = new TdmsProperty(m_groupName, parentGroup,
+                    TdmsProperty prop = new TdmsProperty(m_path, parentGroup,
                         propertyNames[i], propertyDataTypes[i]);
                     // use private shortcut to avoid un-necessary checks
                     AddInternal(prop);
@@ -124,13 +124,13 @@ namespace NationalInstruments.Tdms
             }
         }
 
-        internal TdmsPropertyCollection(string groupName, TdmsChannel parentChannel)
+        internal TdmsPropertyCollection(string path, TdmsChannel parentChannel)
         {
-            m_groupName = groupName;
+            m_path = path;
             m_parent = parentChannel;
-            m_groupType = PropertyOwnerKind.Channel;
+            m_ownerKind = PropertyOwnerKind.Channel;
 
-            // Create a strongly-typed collection of properties based on this group type
+            // Create a strongly-typed collection of properties based on this owner kind
             string[] propertyNames;
             TdmsPropertyDataType[] propertyDataTypes;
             TdmsDataAccessor.GetAllChannelProperties(parentChannel.Handle, out propertyNames,
@@ -140,7 +140,7 @@ namespace NationalInstruments.Tdms
                 // Keeps the first occurrence of a repeated name, as in the other constructors.
                 if (!m_namePropertyHash.ContainsKey(propertyNames[i]))
                 {
-                    TdmsProperty prop = new TdmsProperty(m_groupName, parentChannel, propertyNames[i],
+                    TdmsProperty prop = new TdmsProperty(m_path, parentChannel, propertyNames[i],
                         propertyDataTypes[i]);
                     // use private shortcut to avoid un-necessary checks
                     AddInternal(prop);
@@ -169,19 +169,19 @@ namespace NationalInstruments.Tdms
                 // The out parameter below replaces this array. Its length and order come from the
                 // owner's call, not from the dictionary.
                 object[] retArray = new object[m_namePropertyHash.Keys.Count];
-                if (m_groupType == PropertyOwnerKind.Channel)
+                if (m_ownerKind == PropertyOwnerKind.Channel)
                 {
                     // A channel's file is two parents up (channel, group, file), a group's file is
                     // one up. The file's DateTimeKind decides how stored timestamps are returned.
                     TdmsFile file = (TdmsFile)m_parent.Parent.Parent;
                     TdmsDataAccessor.GetAllChannelPropertyValues(((TdmsChannel)m_parent).Handle, file.DateTimeKind, out retArray);
                 }
-                else if (m_groupType == PropertyOwnerKind.ChannelGroup)
+                else if (m_ownerKind == PropertyOwnerKind.ChannelGroup)
                 {
                     TdmsFile file = (TdmsFile)m_parent.Parent;
                     TdmsChannelHelper.GetAllChannelGroupPropertyValues(((TdmsChannelGroup)m_parent).Handle, file.DateTimeKind, out retArray);
                 }
-                else if (m_groupType == PropertyOwnerKind.File)
+                else if (m_ownerKind == PropertyOwnerKind.File)
                 {
                     TdmsFile file = (TdmsFile)m_parent;
                     FileOperations.GetAllFilePropertyValues(file.Handle, file.DateTimeKind, out retArray);
@@ -216,19 +216,19 @@ namespace NationalInstruments.Tdms
                 }
 
                 object[] retArray = new object[propertyNames.Length];
-                if (m_groupType == PropertyOwnerKind.Channel)
+                if (m_ownerKind == PropertyOwnerKind.Channel)
                 {
                     TdmsFile file = (TdmsFile)m_parent.Parent.Parent;
                     TdmsDataAccessor.GetChannelPropertyValues(((TdmsChannel)m_parent).Handle, propertyNames, file.DateTimeKind,
                         out retArray);
                 }
-                else if (m_groupType == PropertyOwnerKind.ChannelGroup)
+                else if (m_ownerKind == PropertyOwnerKind.ChannelGroup)
                 {
                     TdmsFile file = (TdmsFile)m_parent.Parent;
                     TdmsChannelHelper.GetChannelGroupPropertyValues(((TdmsChannelGroup)m_parent).Handle, propertyNames, file.DateTimeKind,
                         out retArray);
                 }
-                else if (m_groupType == PropertyOwnerKind.File)
+                else if (m_ownerKind == PropertyOwnerKind.File)
                 {
                     TdmsFile file = (TdmsFile)m_parent;
                     FileOperations.GetFilePropertyValues(file.Handle, propertyNames, file.DateTimeKind, out retArray);
@@ -421,16 +421,16 @@ namespace NationalInstruments.Tdms
                 // The property is written to its owner first and recorded here only afterwards. If
                 // the save throws, the list and dictionary stay unchanged and the two remain in
                 // step.
-                switch (m_groupType)
+                switch (m_ownerKind)
                 {
                     case PropertyOwnerKind.File:
-                        value.SaveToFile(m_groupName, (TdmsFile)m_parent);
+                        value.SaveToFile(m_path, (TdmsFile)m_parent);
                         break;
                     case PropertyOwnerKind.ChannelGroup:
-                        value.SaveToChannelGroup(m_groupName, (TdmsChannelGroup)m_parent);
+                        value.SaveToChannelGroup(m_path, (TdmsChannelGroup)m_parent);
                         break;
                     case PropertyOwnerKind.Channel:
-                        value.SaveToChannel(m_groupName, (TdmsChannel)m_parent);
+                        value.SaveToChannel(m_path, (TdmsChannel)m_parent);
                         break;
                 }
                 m_propertyList.Add(value);
@@ -807,8 +807,8 @@ namespace NationalInstruments.Tdms
         /// </summary>
         private static readonly object m_syncRoot = new object();
         private ITdmsContainerObject m_parent;
-        private PropertyOwnerKind m_groupType;
-        private string m_groupName = string.Empty;
+        private PropertyOwnerKind m_ownerKind;
+        private string m_path = string.Empty;
         private List<TdmsProperty> m_propertyList = new List<TdmsProperty>();
         private Dictionary<string, TdmsProperty> m_namePropertyHash = new Dictionary<string, TdmsProperty>();
     }
