@@ -13,31 +13,31 @@ namespace NationalInstruments.Tdms.Internal
         /// Creates the channel in the native library and returns its handle. If the error code is
         /// non-zero, this throws and no handle is returned.
         /// </summary>
-        public static ChannelHandle AddChannel(ChannelGroupHandle file, TdmsDataType dataType, string name, string description, string unit)
+        public static ChannelHandle AddChannel(ChannelGroupHandle group, TdmsDataType dataType, string name, string description, string unit)
         {
             ChannelHandle handle;
             
-            int error = TdmsNativeMethods.TDMS_AddChannel(file, dataType, name, description, unit, out handle);
+            int error = TdmsNativeMethods.TDMS_AddChannel(group, dataType, name, description, unit, out handle);
             
             ExceptionBuilder.CheckErrorAndThrow(error);
             
             return handle;
         }
 
-        public static uint GetChannelCount(ChannelGroupHandle file)
+        public static uint GetChannelCount(ChannelGroupHandle group)
         {
             uint numChannels;
 
-            int error = TdmsNativeMethods.TDMS_GetNumChannels(file, out numChannels);
+            int error = TdmsNativeMethods.TDMS_GetNumChannels(group, out numChannels);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
             return numChannels;    
         }
 
-        public static ChannelHandle[] GetChannels(ChannelGroupHandle file)
+        public static ChannelHandle[] GetChannels(ChannelGroupHandle group)
         {
-            uint numChannels = GetChannelCount(file);
+            uint numChannels = GetChannelCount(group);
 
             // Returns an empty array without calling the native list function when there are no
             // channels.
@@ -46,16 +46,16 @@ namespace NationalInstruments.Tdms.Internal
                 return new ChannelHandle[0];
             }
 
-            return GetChannelsByCount(file, numChannels);
+            return GetChannelsByCount(group, numChannels);
         }
 
-        public static ChannelHandle[] GetChannelsByCount(ChannelGroupHandle file, uint numChannels)
+        public static ChannelHandle[] GetChannelsByCount(ChannelGroupHandle group, uint numChannels)
         {
             IntPtr[] handles = new IntPtr[numChannels];
 
             // The native call fills the array up to the count given. Callers of this overload must
             // pass a count no larger than the real number of channels.
-            int error = TdmsNativeMethods.TDMS_GetChannels(file, handles, (UIntPtr)numChannels);
+            int error = TdmsNativeMethods.TDMS_GetChannels(group, handles, (UIntPtr)numChannels);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
             
@@ -64,7 +64,7 @@ namespace NationalInstruments.Tdms.Internal
             for (uint i = 0; i < numChannels; i++)
             {
                 // Each wrapper is tied to the file that owns the group, not to the group handle.
-                returnHandles[i] = new ChannelHandle(handles[i], file.GetOwnerFile());
+                returnHandles[i] = new ChannelHandle(handles[i], group.GetOwnerFile());
             }
                         
             return returnHandles;
@@ -78,72 +78,72 @@ namespace NationalInstruments.Tdms.Internal
         /// of another width does not convert.
         /// </summary>
         public static void SetPropertyUntyped(
-            ChannelGroupHandle file, 
+            ChannelGroupHandle group, 
             string name, 
             Type type, 
             object value)
         {
             if (type == typeof(sbyte))
             {
-                SetInt8Property(file, name, (sbyte)value);
+                SetInt8Property(group, name, (sbyte)value);
             }
             else if (type == typeof(byte))
             {
-                SetUInt8Property(file, name, (byte)value);
+                SetUInt8Property(group, name, (byte)value);
             }
             else if (type == typeof(Int16))
             {
-                SetInt16Property(file, name, (Int16)value);
+                SetInt16Property(group, name, (Int16)value);
             }
             else if (type == typeof(UInt16))
             {
-                SetUInt16Property(file, name, (UInt16)value);
+                SetUInt16Property(group, name, (UInt16)value);
             }
             else if (type == typeof(Int32))
             {
-                SetInt32Property(file, name, (Int32)value);
+                SetInt32Property(group, name, (Int32)value);
             }
             else if (type == typeof(UInt32))
             {
-                SetUInt32Property(file, name, (UInt32)value);
+                SetUInt32Property(group, name, (UInt32)value);
             }
             else if (type == typeof(Int64))
             {
-                SetInt64Property(file, name, (Int64)value);
+                SetInt64Property(group, name, (Int64)value);
             }
             else if (type == typeof(UInt64))
             {
-                SetUInt64Property(file, name, (UInt64)value);
+                SetUInt64Property(group, name, (UInt64)value);
             }
             else if (type == typeof(Single))
             {
-                SetSingleProperty(file, name, (Single)value);
+                SetSingleProperty(group, name, (Single)value);
             }
             else if (type == typeof(Double))
             {
-                SetDoubleProperty(file, name, (Double)value);
+                SetDoubleProperty(group, name, (Double)value);
             }
             else if (type == typeof(String))
             {
                 // With "as", a value that is not a string is passed on as null instead of
                 // throwing. Every other branch casts, so a mismatched boxed value throws
                 // InvalidCastException, e.g. a boxed int with type Int64.
-                SetStringProperty(file, name, value as string);
+                SetStringProperty(group, name, value as string);
             }
             else if (type == typeof(Boolean))
             {
-                SetBooleanProperty(file, name, (Boolean)value);
+                SetBooleanProperty(group, name, (Boolean)value);
             }
             else if (type == typeof(DateTime) || type == typeof(PrecisionDateTime))
             {
                 if (value is DateTime)
                 {
-                    SetDateTimeProperty(file, name, (DateTime)value);
+                    SetDateTimeProperty(group, name, (DateTime)value);
 
                 }
                 else if (value is PrecisionDateTime)
                 {
-                    SetPrecisionDateTimeProperty(file, name, (PrecisionDateTime)value);
+                    SetPrecisionDateTimeProperty(group, name, (PrecisionDateTime)value);
                 }
             }
             else
@@ -157,10 +157,10 @@ namespace NationalInstruments.Tdms.Internal
         /// Each setter wraps the single value in a one-element array whose element type must match
         /// the property type tag.
         /// </summary>
-        public static void SetInt8Property(ChannelGroupHandle file, string name, sbyte value)
+        public static void SetInt8Property(ChannelGroupHandle group, string name, sbyte value)
         {
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file, 
+                group, 
                 name, 
                 TdmsPropertyDataType.Int8, 
                 new sbyte[]{value});
@@ -169,10 +169,10 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetUInt8Property(ChannelGroupHandle file, string name, byte value)
+        public static void SetUInt8Property(ChannelGroupHandle group, string name, byte value)
         {
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.UInt8,
                 new byte[] { value });
@@ -181,10 +181,10 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetInt16Property(ChannelGroupHandle file, string name, Int16 value)
+        public static void SetInt16Property(ChannelGroupHandle group, string name, Int16 value)
         {
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.Int16,
                 new Int16[] { value });
@@ -193,10 +193,10 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetUInt16Property(ChannelGroupHandle file, string name, UInt16 value)
+        public static void SetUInt16Property(ChannelGroupHandle group, string name, UInt16 value)
         {
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.UInt16,
                 new UInt16[] { value });
@@ -205,10 +205,10 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetInt32Property(ChannelGroupHandle file, string name, Int32 value)
+        public static void SetInt32Property(ChannelGroupHandle group, string name, Int32 value)
         {
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.Int32,
                 new Int32[] { value });
@@ -217,10 +217,10 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetUInt32Property(ChannelGroupHandle file, string name, UInt32 value)
+        public static void SetUInt32Property(ChannelGroupHandle group, string name, UInt32 value)
         {
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.UInt32,
                 new UInt32[] { value });
@@ -229,10 +229,10 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetInt64Property(ChannelGroupHandle file, string name, Int64 value)
+        public static void SetInt64Property(ChannelGroupHandle group, string name, Int64 value)
         {
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.Int64,
                 new Int64[] { value });
@@ -241,10 +241,10 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetUInt64Property(ChannelGroupHandle file, string name, UInt64 value)
+        public static void SetUInt64Property(ChannelGroupHandle group, string name, UInt64 value)
         {
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.UInt64,
                 new UInt64[] { value });
@@ -253,10 +253,10 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetSingleProperty(ChannelGroupHandle file, string name, Single value)
+        public static void SetSingleProperty(ChannelGroupHandle group, string name, Single value)
         {
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.Float,
                 new Single[] { value });
@@ -265,10 +265,10 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetDoubleProperty(ChannelGroupHandle file, string name, Double value)
+        public static void SetDoubleProperty(ChannelGroupHandle group, string name, Double value)
         {
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.Double,
                 new Double[] { value });
@@ -277,10 +277,10 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetStringProperty(ChannelGroupHandle file, string name, String value)
+        public static void SetStringProperty(ChannelGroupHandle group, string name, String value)
         {
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.String,
                 new String[] { value });
@@ -289,13 +289,13 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetBooleanProperty(ChannelGroupHandle file, string name, Boolean value)
+        public static void SetBooleanProperty(ChannelGroupHandle group, string name, Boolean value)
         {
             // Booleans are stored as one byte, 1 for true and 0 for false.
             Byte byteVal = Convert.ToByte(value);
 
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.Boolean,
                 new Byte[] { byteVal });
@@ -304,12 +304,12 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void SetDateTimeProperty(ChannelGroupHandle file, string name, DateTime value)
+        public static void SetDateTimeProperty(ChannelGroupHandle group, string name, DateTime value)
         {
             TdmsTimestamp stamp = TdmsDataConverter.DateTimeToTdmsDateTime(value);
       
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.DateTime,
                 new TdmsTimestamp[] { stamp });
@@ -317,12 +317,12 @@ namespace NationalInstruments.Tdms.Internal
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void SetPrecisionDateTimeProperty(ChannelGroupHandle file, string name, PrecisionDateTime value)
+        public static void SetPrecisionDateTimeProperty(ChannelGroupHandle group, string name, PrecisionDateTime value)
         {
             TdmsTimestamp stamp = TdmsDataConverter.PrecisionDateTimeToTdmsDateTime(value);
             
             int error = TdmsNativeMethods.TDMS_SetChannelGroupProperty(
-                file,
+                group,
                 name,
                 TdmsPropertyDataType.DateTime,
                 new TdmsTimestamp[] { stamp });
@@ -336,7 +336,7 @@ namespace NationalInstruments.Tdms.Internal
         /// date types.
         /// </summary>
         public static void GetPropertyUntyped(
-                ChannelGroupHandle file, 
+                ChannelGroupHandle group, 
                 string name, 
                 Type type, 
                 System.DateTimeKind dateTimeKind,
@@ -349,73 +349,73 @@ namespace NationalInstruments.Tdms.Internal
             if (type == typeof(sbyte))
             {
                 sbyte localSByte = new sbyte();
-                GetInt8Property(file, name, out localSByte);
+                GetInt8Property(group, name, out localSByte);
                 value = localSByte;
             }
             else if (type == typeof(byte))
             {
                 byte localByte = new byte();
-                GetUInt8Property(file, name, out localByte);
+                GetUInt8Property(group, name, out localByte);
                 value = localByte;
             }
             else if (type == typeof(Int16))
             {
                 Int16 localInt16 = new Int16();
-                GetInt16Property(file, name, out localInt16);
+                GetInt16Property(group, name, out localInt16);
                 value = localInt16;
             }
             else if (type == typeof(UInt16))
             {
                 UInt16 localUInt16 = new UInt16();
-                GetUInt16Property(file, name, out localUInt16);
+                GetUInt16Property(group, name, out localUInt16);
                 value = localUInt16;
             }
             else if (type == typeof(Int32))
             {
                 Int32 localInt32 = new Int32();
-                GetInt32Property(file, name, out localInt32);
+                GetInt32Property(group, name, out localInt32);
                 value = localInt32;
             }
             else if (type == typeof(UInt32))
             {
                 UInt32 localUInt32 = new UInt32();
-                GetUInt32Property(file, name, out localUInt32);
+                GetUInt32Property(group, name, out localUInt32);
                 value = localUInt32;
             }
             else if (type == typeof(Int64))
             {
                 Int64 localInt64 = new Int64();
-                GetInt64Property(file, name, out localInt64);
+                GetInt64Property(group, name, out localInt64);
                 value = localInt64;
             }
             else if (type == typeof(UInt64))
             {
                 UInt64 localUInt64 = new UInt64();
-                GetUInt64Property(file, name, out localUInt64);
+                GetUInt64Property(group, name, out localUInt64);
                 value = localUInt64;
             }
             else if (type == typeof(Single))
             {
                 Single localSingle = new Single();
-                GetSingleProperty(file, name, out localSingle);
+                GetSingleProperty(group, name, out localSingle);
                 value = localSingle;
             }
             else if (type == typeof(Double))
             {
                 Double localDouble = new Double();
-                GetDoubleProperty(file, name, out localDouble);
+                GetDoubleProperty(group, name, out localDouble);
                 value = localDouble;
             }
             else if (type == typeof(String))
             {
                 String localString;
-                GetStringProperty(file, name, out localString);
+                GetStringProperty(group, name, out localString);
                 value = localString;
             }
             else if (type == typeof(Boolean))
             {
                 Boolean localBoolean = new Boolean();
-                GetBooleanProperty(file, name, out localBoolean);
+                GetBooleanProperty(group, name, out localBoolean);
                 value = localBoolean;
             }
             else if (type == typeof(DateTime) || type == typeof(PrecisionDateTime))
@@ -425,13 +425,13 @@ namespace NationalInstruments.Tdms.Internal
                 if (type == typeof(DateTime))
                 {
                     DateTime dateTime;
-                    TdmsChannelHelper.GetDateTimeProperty(file, name, dateTimeKind, out dateTime);
+                    TdmsChannelHelper.GetDateTimeProperty(group, name, dateTimeKind, out dateTime);
                     value = dateTime;
                 }
                 else
                 {
                     PrecisionDateTime dateTime;
-                    TdmsChannelHelper.GetPrecisionDateTimeProperty(file, name, dateTimeKind, out dateTime);
+                    TdmsChannelHelper.GetPrecisionDateTimeProperty(group, name, dateTimeKind, out dateTime);
                     value = dateTime;
                 }
             }
@@ -442,85 +442,85 @@ namespace NationalInstruments.Tdms.Internal
             }
         }
 
-        public static void GetInt8Property(ChannelGroupHandle file, string name, out sbyte value)
+        public static void GetInt8Property(ChannelGroupHandle group, string name, out sbyte value)
         {
             // The size argument is the byte width of the value: 1 here and 2, 4 or 8 in the wider
             // getters.
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)1);
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out value, (UIntPtr)1);
             
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
 
-        public static void GetUInt8Property(ChannelGroupHandle file, string name, out byte value)
+        public static void GetUInt8Property(ChannelGroupHandle group, string name, out byte value)
         {
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)1);
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out value, (UIntPtr)1);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
-        public static void GetInt16Property(ChannelGroupHandle file, string name, out Int16 value)
+        public static void GetInt16Property(ChannelGroupHandle group, string name, out Int16 value)
         {
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(Int16));
-
-            ExceptionBuilder.CheckErrorAndThrow(error);
-        }
-
-
-        public static void GetUInt16Property(ChannelGroupHandle file, string name, out UInt16 value)
-        {
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(UInt16));
-
-            ExceptionBuilder.CheckErrorAndThrow(error);
-        }
-
-        public static void GetInt32Property(ChannelGroupHandle file, string name, out Int32 value)
-        {
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(Int32));
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out value, (UIntPtr)sizeof(Int16));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
 
-        public static void GetUInt32Property(ChannelGroupHandle file, string name, out UInt32 value)
+        public static void GetUInt16Property(ChannelGroupHandle group, string name, out UInt16 value)
         {
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(UInt32));
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out value, (UIntPtr)sizeof(UInt16));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+        public static void GetInt32Property(ChannelGroupHandle group, string name, out Int32 value)
+        {
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out value, (UIntPtr)sizeof(Int32));
+
+            ExceptionBuilder.CheckErrorAndThrow(error);
+        }
+
+
+        public static void GetUInt32Property(ChannelGroupHandle group, string name, out UInt32 value)
+        {
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out value, (UIntPtr)sizeof(UInt32));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }   
 
-        public static void GetInt64Property(ChannelGroupHandle file, string name, out Int64 value)
+        public static void GetInt64Property(ChannelGroupHandle group, string name, out Int64 value)
         {
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(Int64));
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out value, (UIntPtr)sizeof(Int64));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
 
-        public static void GetUInt64Property(ChannelGroupHandle file, string name, out UInt64 value)
+        public static void GetUInt64Property(ChannelGroupHandle group, string name, out UInt64 value)
         {
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)sizeof(UInt64));
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out value, (UIntPtr)sizeof(UInt64));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
-        public static void GetSingleProperty(ChannelGroupHandle file, string name, out Single value)
+        public static void GetSingleProperty(ChannelGroupHandle group, string name, out Single value)
         {
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)4);
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out value, (UIntPtr)4);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
-        public static void GetDoubleProperty(ChannelGroupHandle file, string name, out Double value)
+        public static void GetDoubleProperty(ChannelGroupHandle group, string name, out Double value)
         {
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out value, (UIntPtr)8);
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out value, (UIntPtr)8);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
         }
 
 
-        public static void GetStringProperty(ChannelGroupHandle file, string name, out String value)
+        public static void GetStringProperty(ChannelGroupHandle group, string name, out String value)
         {
             UInt32 length = new UInt32();
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupStringPropertyLength(file, name, ref length);
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupStringPropertyLength(group, name, ref length);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
@@ -531,7 +531,7 @@ namespace NationalInstruments.Tdms.Internal
             // Passes length + 1 as the buffer size, one more than the reported string length,
             // which leaves room for a terminator the length does not count. The builder's capacity
             // is only a starting size; the marshaller sizes the native buffer.
-            error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, localSB, (UIntPtr)(length + 1));
+            error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, localSB, (UIntPtr)(length + 1));
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
@@ -539,10 +539,10 @@ namespace NationalInstruments.Tdms.Internal
         }
 
 
-        public static void GetBooleanProperty(ChannelGroupHandle file, string name, out Boolean value)
+        public static void GetBooleanProperty(ChannelGroupHandle group, string name, out Boolean value)
         {
             Byte byteVal;
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out byteVal, (UIntPtr)1);
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out byteVal, (UIntPtr)1);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
@@ -551,7 +551,7 @@ namespace NationalInstruments.Tdms.Internal
         }
 
         public static void GetDateTimeProperty(
-            ChannelGroupHandle file,
+            ChannelGroupHandle group,
             string name,
             System.DateTimeKind kind,
             out DateTime value)
@@ -560,7 +560,7 @@ namespace NationalInstruments.Tdms.Internal
             
             // Passes 0 as the size here, unlike the numeric getters, which pass the width of their
             // type.
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out timeStamp, (UIntPtr)(UInt32)0);
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out timeStamp, (UIntPtr)(UInt32)0);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
@@ -568,7 +568,7 @@ namespace NationalInstruments.Tdms.Internal
         }
 
         public static void GetPrecisionDateTimeProperty(
-            ChannelGroupHandle file,
+            ChannelGroupHandle group,
             string name,
             System.DateTimeKind kind,
             out PrecisionDateTime value)
@@ -576,18 +576,18 @@ namespace NationalInstruments.Tdms.Internal
             TdmsTimestamp timeStamp;
 
             // Same zero size as the DateTime getter; both read into one TdmsTimestamp.
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(file, name, out timeStamp, (UIntPtr)(UInt32)0);
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out timeStamp, (UIntPtr)(UInt32)0);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
             value = TdmsDataConverter.TdmsDateTimeToPrecisionDateTime(timeStamp, kind);
         }
 
-        public static bool ChannelGroupPropertyExists(ChannelGroupHandle file, string name)
+        public static bool ChannelGroupPropertyExists(ChannelGroupHandle group, string name)
         {
             int retValue = 0;
 
-            int error = TdmsNativeMethods.TDMS_ChannelGroupPropertyExists(file, name, ref retValue);
+            int error = TdmsNativeMethods.TDMS_ChannelGroupPropertyExists(group, name, ref retValue);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
@@ -595,22 +595,22 @@ namespace NationalInstruments.Tdms.Internal
             return Convert.ToBoolean(retValue);
         }
 
-        public static UInt32 GetChannelGroupPropertyCount(ChannelGroupHandle file)
+        public static UInt32 GetChannelGroupPropertyCount(ChannelGroupHandle group)
         {
             UInt32 numProps = 0;
 
-            int error = TdmsNativeMethods.TDMS_GetNumChannelGroupProperties(file, ref numProps);
+            int error = TdmsNativeMethods.TDMS_GetNumChannelGroupProperties(group, ref numProps);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
             return numProps;
         }
 
-        public static TdmsPropertyDataType GetChannelGroupPropertyType(ChannelGroupHandle file, string name)
+        public static TdmsPropertyDataType GetChannelGroupPropertyType(ChannelGroupHandle group, string name)
         {
             TdmsPropertyDataType type;
 
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupPropertyType(file, name, out type);
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupPropertyType(group, name, out type);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
@@ -621,17 +621,17 @@ namespace NationalInstruments.Tdms.Internal
         /// The name and type arrays are filled in the same order, so names[i] has types[i].
         /// </summary>
         public static void GetAllChannelGroupPropertyNamesAndTypes(
-            ChannelGroupHandle file,
+            ChannelGroupHandle group,
             out String[] names,
             out TdmsPropertyDataType[] types)
         {
-            UInt32 length = GetChannelGroupPropertyCount(file);
+            UInt32 length = GetChannelGroupPropertyCount(group);
 
             IntPtr[] nameHandles = new IntPtr[length];
             types = new TdmsPropertyDataType[length];
            
             int error = TdmsNativeMethods.TDMS_GetAllChannelGroupPropertiesInternal(
-                file,
+                group,
                 (UIntPtr)length,
                 nameHandles,
                 types,
@@ -651,17 +651,17 @@ namespace NationalInstruments.Tdms.Internal
         }
 
         public static void GetAllChannelGroupPropertyValues(
-            ChannelGroupHandle file,
+            ChannelGroupHandle group,
             System.DateTimeKind kind,
             out Object[] values)
         {
-            UInt32 length = GetChannelGroupPropertyCount(file);
+            UInt32 length = GetChannelGroupPropertyCount(group);
 
             TdmsPropertyDataType[] types = new TdmsPropertyDataType[length];
             IntPtr[] valueHandles = new IntPtr[length];
 
             int error = TdmsNativeMethods.TDMS_GetAllChannelGroupPropertiesInternal(
-                file,
+                group,
                 (UIntPtr)length,
                 null,
                 types,
@@ -683,7 +683,7 @@ namespace NationalInstruments.Tdms.Internal
         }
 
         public static void GetChannelGroupPropertyValues(
-                ChannelGroupHandle file,
+                ChannelGroupHandle group,
                 String[] names,
                 System.DateTimeKind kind,
                 out Object[] values)
@@ -699,7 +699,7 @@ namespace NationalInstruments.Tdms.Internal
             IntPtr[] nameHandles = TdmsDataConverter.StringArrayToAnsiIntPtrArray(names);
 
             int error = TdmsNativeMethods.TDMS_GetChannelGroupPropertiesInternal(
-                file,
+                group,
                 (UIntPtr)length,
                 nameHandles,
                 types,
