@@ -560,7 +560,7 @@ namespace NationalInstruments.Tdms.Internal
             
             // Passes 0 as the size here, unlike the numeric getters, which pass the width of their
             // type.
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out timeStamp, (UIntPtr)(UInt32)0);
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out timeStamp, (UIntPtr)0);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
@@ -576,7 +576,7 @@ namespace NationalInstruments.Tdms.Internal
             TdmsTimestamp timeStamp;
 
             // Same zero size as the DateTime getter; both read into one TdmsTimestamp.
-            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out timeStamp, (UIntPtr)(UInt32)0);
+            int error = TdmsNativeMethods.TDMS_GetChannelGroupProperty(group, name, out timeStamp, (UIntPtr)0);
 
             ExceptionBuilder.CheckErrorAndThrow(error);
 
@@ -733,15 +733,14 @@ namespace NationalInstruments.Tdms.Internal
 
         public static void AppendInt8Values(ChannelHandle[] channels, sbyte[] data, TdmsDataLayout layout, bool saveFile)
         {
-            // Each channel handle is turned into a raw pointer before the call. The counts are
-            // cast through UInt32, so lengths above UInt32.MaxValue are not expected.
+            // Each channel handle is turned into a raw pointer before the call.
             IntPtr[] handleArray = TdmsDataConverter.ChannelHandleArrayToIntPtrArray(channels);
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 data,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -754,9 +753,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 data,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -769,9 +768,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 data,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -784,9 +783,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 data,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -799,9 +798,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 data,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -814,9 +813,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 data,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -829,9 +828,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 data,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -844,9 +843,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 data,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -859,9 +858,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 data,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -874,9 +873,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 data,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -889,9 +888,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 data,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -907,9 +906,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 marshalData,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -926,9 +925,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 marshalData,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
@@ -943,9 +942,9 @@ namespace NationalInstruments.Tdms.Internal
 
             int error = TdmsNativeMethods.TDMS_AppendDataValuesMultiChannel(
                 handleArray,
-                (UIntPtr)(UInt32)channels.Length,
+                (UIntPtr)channels.Length,
                 marshalData,
-                (UIntPtr)(UInt32)data.Length,
+                (UIntPtr)data.Length,
                 layout,
                 Convert.ToInt32(saveFile));
 
