@@ -48,7 +48,7 @@ namespace NationalInstruments.Tdms
         private bool                _autoSave = true;
         private TdmsFileAccess      _access;
         private DateTimeKind        _dateTimeKind  = DateTimeKind.Local;
-        private PropertyCache       _propertyAndObjectDictionary;
+        private PropertyCache       _propertyCache;
         /// <include file='Doc/TdmsFile.xml' path='TdmsFile/Class[@name="TdmsFile"]/members/member[@name="M:TdmsFile(System.String)"]/docs/*'/>
         [EditorBrowsable(EditorBrowsableState.Never)]
         [Obsolete("Use TdmsFile(string, TdmsFileOptions) to achieve the same functionality.")]
@@ -110,7 +110,7 @@ namespace NationalInstruments.Tdms
 
                 // The cache is created before Open so property lookups made after opening find it
                 // ready.
-                _propertyAndObjectDictionary = new PropertyCache(this);
+                _propertyCache = new PropertyCache(this);
 
                 Open(fileOptions);
                 // Auto-save is turned on again after opening, so a new TdmsFile always starts with
@@ -562,7 +562,7 @@ namespace NationalInstruments.Tdms
 
                 // The cache is checked first; the file is queried only when the cache does not
                 // know the name, and null is returned if neither has it.
-                bool exist = _propertyAndObjectDictionary.HasProperty(name);
+                bool exist = _propertyCache.HasProperty(name);
                 if( !exist )
                     exist = FileOperations.FilePropertyExists(_handle, name);
                 TdmsProperty property = null;
@@ -691,7 +691,7 @@ namespace NationalInstruments.Tdms
         /// <include file='Doc/TdmsFile.xml' path='TdmsFile/Class[@name="TdmsFile"]/members/member[@name="M:HasProperty(System.String)"]/docs/*'/>
         internal bool HasProperty(string name)
         {
-            return _propertyAndObjectDictionary.HasProperty(name);
+            return _propertyCache.HasProperty(name);
         }
 
         /// <include file='Doc/TdmsFile.xml' path='TdmsFile/Class[@name="TdmsFile"]/members/member[@name="M:GetPropertyValue(System.String)"]/docs/*'/>
@@ -705,7 +705,7 @@ namespace NationalInstruments.Tdms
             string returnString = String.Empty;
             // Returns an empty string when the property is not cached or is not a string, so the
             // string properties never read as null.
-            if( _propertyAndObjectDictionary.HasProperty(propertyName) && FileOperations.GetFilePropertyType(_handle, propertyName) == TdmsPropertyDataType.String )
+            if( _propertyCache.HasProperty(propertyName) && FileOperations.GetFilePropertyType(_handle, propertyName) == TdmsPropertyDataType.String )
                 FileOperations.GetFileProperty(_handle, propertyName, out returnString);
             return returnString;
         }

@@ -15,7 +15,7 @@ internal static class Unlicensed
         TdmsFile file = Make<TdmsFile>("_path", path, "_internalPath",
             (System.IO.Path.IsPathRooted(path) ? path : System.IO.Path.GetFullPath(path)).ToUpperInvariant(),
             "_autoSave", true, "_dateTimeKind", DateTimeKind.Local);
-        Set(file, "_propertyAndObjectDictionary", Cache(file));
+        Set(file, "_propertyCache", Cache(file));
         typeof(TdmsFile).GetMethod("Open", Members, new[] { typeof(TdmsFileOptions) })
             .Invoke(file, BindingFlags.DoNotWrapExceptions, null, new object[] { options }, null);
         return file;

@@ -12,7 +12,7 @@ namespace NationalInstruments.Tdms.Internal
         /// The owning file handle is kept so the channel can check, at release time, whether the
         /// file is still open.
         /// </summary>
-        private FileHandle _TdmsSafeFileHandle;
+        private FileHandle _parentFile;
 
         /// <summary>
         /// Starts with a zero handle and ownsHandle true, so the runtime calls ReleaseHandle only
@@ -21,14 +21,14 @@ namespace NationalInstruments.Tdms.Internal
         private ChannelHandle()
             : base(IntPtr.Zero, true)
         {
-            _TdmsSafeFileHandle = null;
+            _parentFile = null;
         }
 
-        internal ChannelHandle(IntPtr handle, FileHandle tdmsSafeFileHandle)
+        internal ChannelHandle(IntPtr handle, FileHandle parentFile)
             : this()
         {
             SetHandle(handle);
-            _TdmsSafeFileHandle = tdmsSafeFileHandle;
+            _parentFile = parentFile;
         }
 
         public override bool IsInvalid
@@ -46,7 +46,7 @@ namespace NationalInstruments.Tdms.Internal
             lock (SyncLock.SyncRoot)
             {
                 // Close the channel only while the file handle is still valid; always clear the handle.
-                if (_TdmsSafeFileHandle != null && !(_TdmsSafeFileHandle.IsInvalid))
+                if (_parentFile != null && !(_parentFile.IsInvalid))
                 {
                     // HandleRef keeps this object alive until the native close returns.
                     HandleRef stateHandleRef = new HandleRef(this, handle);
