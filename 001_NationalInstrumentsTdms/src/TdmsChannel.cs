@@ -286,7 +286,7 @@ namespace NationalInstruments.Tdms {
             }
         }
 
-        internal void RefreshGroup() {
+        internal void FlushParentFile() {
             group.FlushParentFile();
         }
 
@@ -840,7 +840,7 @@ namespace NationalInstruments.Tdms {
 
         /// <summary>
         /// The field is always updated, so a later attach uses the new value. The file is written,
-        /// and the group refreshed, only while the channel is attached.
+        /// and the parent file flushed, only while the channel is attached.
         /// </summary>
         private void SetStringPropertyValue(string value, string propertyName) {
             if (value == null) {

@@ -713,10 +713,10 @@ namespace NationalInstruments.Tdms
         /// <summary>
         /// Saves the parent TDMS file.
         /// </summary>
-        /// <param name="flushBuffers">If true, then saves the file. Otherwise, only marks the file as modified.</param>
-        internal void SaveParentFile(bool flushBuffers)
+        /// <param name="save">If true, then saves the file. Otherwise, only marks the file as modified.</param>
+        internal void SaveParentFile(bool save)
         {
-            this.fileParent.SaveOrMarkModified(flushBuffers);
+            this.fileParent.SaveOrMarkModified(save);
         }
 
         /// <summary>
@@ -750,7 +750,7 @@ namespace NationalInstruments.Tdms
             {
                 lock (SyncLock.SyncRoot)
                 {
-                    return this.GetPropertyAllowingNull(channelGroupName);
+                    return this.GetStringPropertyValue(channelGroupName);
                 }
             }
 
@@ -758,7 +758,7 @@ namespace NationalInstruments.Tdms
             {
                 lock (SyncLock.SyncRoot)
                 {
-                    this.SetPropertyAllowingNull(value, channelGroupName);
+                    this.SetStringPropertyValue(value, channelGroupName);
                 }
             }
         }
@@ -775,7 +775,7 @@ namespace NationalInstruments.Tdms
             {
                 lock (SyncLock.SyncRoot)
                 {
-                    return this.GetPropertyAllowingNull(channelGroupDescription);
+                    return this.GetStringPropertyValue(channelGroupDescription);
                 }
             }
 
@@ -783,7 +783,7 @@ namespace NationalInstruments.Tdms
             {
                 lock (SyncLock.SyncRoot)
                 {
-                    this.SetPropertyAllowingNull(value, channelGroupDescription);
+                    this.SetStringPropertyValue(value, channelGroupDescription);
                 }
             }
         }
@@ -1180,7 +1180,7 @@ namespace NationalInstruments.Tdms
         }
 
         /// <summary>
-        /// Writes a digital wavefrom to a channel associated with this channel group.
+        /// Writes a digital waveform to a channel associated with this channel group.
         /// </summary>
         /// <param name="channel">The TDMS channel of the data to write to.</param>
         /// <param name="waveform">The waveform to write to the channel.</param>
@@ -1794,13 +1794,13 @@ namespace NationalInstruments.Tdms
             {
                 // The channel just before the target in the group is used as its timing channel
                 // when none is linked. Index 0 has no channel before it and is rejected.
-                int preceedingIndex = indexOfChannel - 1;
-                if (preceedingIndex < 0)
+                int precedingIndex = indexOfChannel - 1;
+                if (precedingIndex < 0)
                 {
                     throw ExceptionBuilder.NoCorrespondingTimingChannel();
                 }
 
-                timingChannel = channelGroupChannels[preceedingIndex];
+                timingChannel = channelGroupChannels[precedingIndex];
 
                 // Store this new timing channel now that it matters.
                 channelToWrite.SetLinkedChannel(timingChannel);
@@ -1835,13 +1835,13 @@ namespace NationalInstruments.Tdms
                 PrecisionDateTime[] preciseTimeStamps = waveform.GetPrecisionTimeStamps();
                 if (timingChannelDataType == typeof(double))
                 {
-                    double[] doulbes = new double[preciseTimeStamps.Length];
+                    double[] doubles = new double[preciseTimeStamps.Length];
                     for (int j = 0; j < preciseTimeStamps.Length; ++j)
                     {
-                        doulbes[j] = preciseTimeStamps[j].WholeSeconds + preciseTimeStamps[j].FractionalSeconds * TdmsDataConverter.SecondsPerFraction;
+                        doubles[j] = preciseTimeStamps[j].WholeSeconds + preciseTimeStamps[j].FractionalSeconds * TdmsDataConverter.SecondsPerFraction;
                     }
 
-                    timingChannel.AppendData<double>(doulbes, waveformWriteOptions.SaveFile);
+                    timingChannel.AppendData<double>(doubles, waveformWriteOptions.SaveFile);
                 }
                 else
                 {
@@ -1981,15 +1981,15 @@ namespace NationalInstruments.Tdms
                     }
 
                     int indexOfChannel = channelGroupChannels.IndexOf(channels[i]);
-                    int preceedingIndex = indexOfChannel - 1;
+                    int precedingIndex = indexOfChannel - 1;
                     // The first channel of the group has no channel before it, so it cannot be
                     // given a timing channel.
-                    if (preceedingIndex < 0)
+                    if (precedingIndex < 0)
                     {
                         throw ExceptionBuilder.NoCorrespondingTimingChannel();
                     }
 
-                    timingChannels[i] = channelGroupChannels[preceedingIndex];
+                    timingChannels[i] = channelGroupChannels[precedingIndex];
 
                     // Store this new timing channel now that it matters.
                     channels[i].SetLinkedChannel(timingChannels[i]);
@@ -2398,11 +2398,9 @@ namespace NationalInstruments.Tdms
                     // In single-time-channel layout, the group's first channel is the timing
                     // channel shared by all data channels.
                     TdmsChannel timingChannel = channelGroupChannels[0];
-                    ChannelHandle hchannel = channel.Handle;
-                    ChannelHandle htiming = timingChannel.Handle;
 
-                    ulong dataCount = TdmsDataAccessor.GetDataValueCount(hchannel);
-                    ulong waveformSampleCount = TdmsDataAccessor.GetDataValueCount(htiming);
+                    ulong dataCount = TdmsDataAccessor.GetDataValueCount(channel.Handle);
+                    ulong waveformSampleCount = TdmsDataAccessor.GetDataValueCount(timingChannel.Handle);
                     // Each data sample needs exactly one timestamp. Different counts are rejected
                     // instead of being paired partially.
                     if (dataCount != waveformSampleCount)
@@ -2614,13 +2612,13 @@ namespace NationalInstruments.Tdms
             }
 
             PrecisionTimeSpan offsetFromStartTime = PrecisionTimeSpan.FromSeconds(offsetValue);
-            PrecisionTimeSpan increment1 = PrecisionTimeSpan.FromSeconds(incrementValue);
+            PrecisionTimeSpan sampleInterval = PrecisionTimeSpan.FromSeconds(incrementValue);
 
             // A zero increment, whether missing or stored as 0, gives timing with no interval
             // instead of regular timing.
             if (incrementValue != 0)
             {
-                preciseTiming = PrecisionWaveformTiming.CreateWithRegularInterval(increment1, preciseDataStartTime, offsetFromStartTime);
+                preciseTiming = PrecisionWaveformTiming.CreateWithRegularInterval(sampleInterval, preciseDataStartTime, offsetFromStartTime);
             }
             else
             {
@@ -3084,7 +3082,7 @@ namespace NationalInstruments.Tdms
         /// </summary>
         /// <param name="propertyName">The desired property name.</param>
         /// <returns>The property, or the empty string if it has never been set.</returns>
-        private string GetPropertyAllowingNull(string propertyName)
+        private string GetStringPropertyValue(string propertyName)
         {
             if (this.disposed)
             {
@@ -3129,7 +3127,7 @@ namespace NationalInstruments.Tdms
         /// </summary>
         /// <param name="value">The new value to set.</param>
         /// <param name="propertyName">The desired property setting.</param>
-        private void SetPropertyAllowingNull(string value, string propertyName)
+        private void SetStringPropertyValue(string value, string propertyName)
         {
             if (value == null)
             {

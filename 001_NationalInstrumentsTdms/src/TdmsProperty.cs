@@ -216,8 +216,8 @@ namespace NationalInstruments.Tdms
             Type type = GetDataType();
 
             TdmsDataAccessor.SetPropertyValue(tdmsChannel.Handle, _name, type, _value);
-            // For channels, the owning group is refreshed instead of the channel being notified.
-            tdmsChannel.RefreshGroup();
+            // For channels, the parent file is flushed through the owning group.
+            tdmsChannel.FlushParentFile();
         }
 
         /// <summary>
@@ -613,7 +613,7 @@ namespace NationalInstruments.Tdms
                     case PropertyOwnerKind.Channel:
                         TdmsChannel tdmsChannel = (TdmsChannel)_container;
                         TdmsDataAccessor.SetPropertyValue(tdmsChannel.Handle, _name, type, value);
-                        tdmsChannel.RefreshGroup();
+                        tdmsChannel.FlushParentFile();
                         break;
                 }
             }
