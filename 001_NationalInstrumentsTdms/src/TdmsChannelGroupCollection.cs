@@ -50,9 +50,9 @@ namespace NationalInstruments.Tdms
             {
                 TdmsChannelGroup cg =
                     new TdmsChannelGroup(_path, _parent, channelGroups[i]);
-                // Uses the private overload, which skips the null check and Attach. These groups
+                // InternalAdd skips the null check and Attach that Add performs. These groups
                 // were built with this path and parent, so attaching them again is not needed.
-                Add(cg, true);
+                InternalAdd(cg);
             }
         }
         
@@ -169,12 +169,12 @@ namespace NationalInstruments.Tdms
         
         /// <summary>
         /// Adds a <see cref="TdmsChannelGroup"/> to the end of the
-        /// <see cref="TdmsChannelGroupCollection"/>; Overrides the default
-        /// behavior to bypass relocation.  This should not be used by external callers.
+        /// <see cref="TdmsChannelGroupCollection"/>; unlike Add, it does not
+        /// attach the group.  This should not be used by external callers.
         /// </summary>
         /// <param name="value">The <see cref="TdmsChannelGroup"/> to be added to the end of the
         /// <see cref="TdmsChannelGroupCollection"/></param>
-        void Add(TdmsChannelGroup value, bool isNew)
+        private void InternalAdd(TdmsChannelGroup value)
         {
             _channelGroups.Add(value);
         }
