@@ -604,8 +604,6 @@ namespace NationalInstruments.Tdms
         {
             lock(SyncLock.SyncRoot)
             {
-                int i = -1;
-                int j = -1;
                 if( path == null )
                     throw ExceptionBuilderBase.ArgumentNull("path");
                 if( path.Length == 0 )
@@ -619,7 +617,7 @@ namespace NationalInstruments.Tdms
                     File.Delete(path);
                     // Deletion can finish late, so the loop waits up to ten steps of 100 ms, about
                     // one second; it never fails if the file is still there afterwards.
-                    for( i = 0; i < 10; i++ )
+                    for( int i = 0; i < 10; i++ )
                     {
                         if( File.Exists(path) )
                             Thread.Sleep(100);
@@ -629,7 +627,7 @@ namespace NationalInstruments.Tdms
                 if( File.Exists(path + TdmsIndexFileSuffix) )
                 {
                     File.Delete(path + TdmsIndexFileSuffix);
-                    for( j = 0; j < 10; j++ )
+                    for( int j = 0; j < 10; j++ )
                     {
                         if( File.Exists(path + TdmsIndexFileSuffix) )
                             Thread.Sleep(100);

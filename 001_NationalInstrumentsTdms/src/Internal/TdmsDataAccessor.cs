@@ -756,8 +756,7 @@ namespace NationalInstruments.Tdms.Internal
 
 			// The names were freed once the call returned; values are converted before theirs are.
 			data = TdmsDataConverter.IntPtrPropertyArrayToObjectArray(dataPtr, propertyTypes, kind);
-			int i;
-			for (i = 0; i < numProperties; i++)
+			for (int i = 0; i < numProperties; i++)
 				TdmsNativeMethods.TDMS_FreeMemory(dataPtr[i]);
 		}
 
