@@ -86,7 +86,7 @@ Partial Public Class ELVITRO840_Form1
     ''' The polls are set up before anything else, and all password levels are cleared so each load
     ''' starts with nothing unlocked.
     ''' </summary>
-    Private Sub VBExample_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub ELVITRO840_Form1_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         'modbus define
         poll_define()
         Password_check = False
