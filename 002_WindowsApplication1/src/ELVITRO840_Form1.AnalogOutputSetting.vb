@@ -470,11 +470,11 @@ Partial Public Class ELVITRO840_Form1
     End Sub
 
     Private Sub Button71_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button71.Click
-        Dim Int_CT_Secondary As UInt32
+        Dim Pulse_Rate As UInt32
         Dim Mini_Pulse_Rate As UInt32
         ' Converting to UInt32 throws on negative or non-numeric text before the range check is
         ' reached.
-        Int_CT_Secondary = TextBox34.Text
+        Pulse_Rate = TextBox34.Text
         ' The minimum pulse rate is 3000 when CT_Secondary is below 2 and 700 otherwise; the upper
         ' limit is 65000 either way. The value checked and written to register 131 is the one from
         ' TextBox34.
@@ -483,8 +483,8 @@ Partial Public Class ELVITRO840_Form1
         Else
             Mini_Pulse_Rate = 700
         End If
-        If Int_CT_Secondary >= Mini_Pulse_Rate And Int_CT_Secondary <= 65000 Then
-            m_svr1.Register(0) = UInt_to_Int(Int_CT_Secondary)
+        If Pulse_Rate >= Mini_Pulse_Rate And Pulse_Rate <= 65000 Then
+            m_svr1.Register(0) = UInt_to_Int(Pulse_Rate)
             status_1 = m_svr1.PresetSingleRegister(ID_MODBUS, 131US)
             ' The beep sounds only when the write reports success; nothing is shown when it fails.
             If status_1 = True Then

@@ -24,7 +24,7 @@ Partial Public Class ELVITRO840_Form1
         Label357.Text = DateTime.Now.ToString
         ' The previous error code and the LED state are kept from tick to tick, so the LEDs
         ' toggle each time the error code changes.
-        Static password_unlock_Led As Boolean
+        Static led_state As Boolean
 
         Dim error_code As UInt16
         Static pre_error_code As UInt16
@@ -50,10 +50,10 @@ Partial Public Class ELVITRO840_Form1
         Else
             pre_error_code = error_code
             'update led_state and error time
-            If password_unlock_Led = True Then
-                password_unlock_Led = False
+            If led_state = True Then
+                led_state = False
             Else
-                password_unlock_Led = True
+                led_state = True
             End If
         End If
 
@@ -65,12 +65,12 @@ Partial Public Class ELVITRO840_Form1
         ' Bit 0 of the error code drives Led9, and any nonzero result lights it. For example, 5
         ' And 1 = 1.
         Led9.Value = (1 And error_code)
-        Led10.Value = password_unlock_Led
-        Led11.Value = password_unlock_Led
-        Led12.Value = password_unlock_Led
-        Led13.Value = password_unlock_Led
-        Led14.Value = password_unlock_Led
-        Led15.Value = password_unlock_Led
+        Led10.Value = led_state
+        Led11.Value = led_state
+        Led12.Value = led_state
+        Led13.Value = led_state
+        Led14.Value = led_state
+        Led15.Value = led_state
 
         '*************** CONFIGURATION and Information ********************************
         Serial_Number = Read_Holding_Register(7)
