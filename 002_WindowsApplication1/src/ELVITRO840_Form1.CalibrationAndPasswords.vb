@@ -197,20 +197,20 @@ Partial Public Class ELVITRO840_Form1
         Change_Password.Show()
     End Sub
     Public Function Change_Password_Function() As Boolean
-        Dim new_3 As UInteger
+        Dim new_password As UInteger
         Dim retype_new As UInteger
 
         ' CUInt throws on non-numeric or negative text, so only whole numbers of 0 or more reach
         ' the checks below.
-        new_3 = CUInt(Change_Password.TextBox1.Text)
+        new_password = CUInt(Change_Password.TextBox1.Text)
         retype_new = CUInt(Change_Password.TextBox2.Text)
 
 
-        If new_3 = retype_new Then
+        If new_password = retype_new Then
             ' Only a value of at most 9999 that matches the retyped entry is written to register
             ' 8.
-            If new_3 >= 0 And new_3 <= 9999 Then
-                m_svr1.Register(0) = new_3
+            If new_password >= 0 And new_password <= 9999 Then
+                m_svr1.Register(0) = new_password
                 status_1 = m_svr1.PresetSingleRegister(ID_MODBUS, CUShort(8))
                 If status_1 Then
                     MsgBox("Password Change Successfuly ", MsgBoxStyle.OkOnly)

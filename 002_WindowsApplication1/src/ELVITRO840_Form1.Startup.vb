@@ -72,10 +72,10 @@ Partial Public Class ELVITRO840_Form1
     Function UInt_to_Int(ByVal Uinput As UInt32) As Integer
         If (Uinput >= 32768) Then
             Uinput = Uinput Xor (&HFFFFUL) 'invert all bits
-            Dim Iwpt As Int32 = CType(Uinput, Int32)
-            Iwpt = -1 * Iwpt 'convert to negative
-            Iwpt = Iwpt - 1 'take 1
-            Return Iwpt
+            Dim Ioutput As Int32 = CType(Uinput, Int32)
+            Ioutput = -1 * Ioutput 'convert to negative
+            Ioutput = Ioutput - 1 'take 1
+            Return Ioutput
         Else
             Return CType(Uinput, Int32)
         End If
