@@ -64,8 +64,6 @@ Partial Public Class ELVITRO840_Form1
         Dim X_for_cal_Y(3) As Single
         Dim angle_radian(3) As Single
         Dim j As UInt16
-        Dim y As UInt16
-        Dim x As UInt16
 
         Analog_Output_Setting_X_Quantity_Real(0) = TextBox110.Text
         If CheckBox101.Checked = True Then
@@ -520,7 +518,6 @@ Partial Public Class ELVITRO840_Form1
     End Sub
 
     Private Sub Button80_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button80.Click
-        Dim Mask_Adrcss As Integer = 0
         ' Buttons 80 to 83 write 0, 2000, 6000 and 10000 to register 54. Their LED is lit and the
         ' others cleared only after a successful write, so the LEDs show the last value written
         ' successfully.
@@ -537,7 +534,6 @@ Partial Public Class ELVITRO840_Form1
     End Sub
 
     Private Sub Button81_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button81.Click
-        Dim Mask_Adrcss As Integer = 0
         m_svr1.Register(0) = 2000
         status_1 = m_svr1.PresetSingleRegister(ID_MODBUS, 54US)
         If status_1 = True Then
@@ -551,7 +547,6 @@ Partial Public Class ELVITRO840_Form1
     End Sub
 
     Private Sub Button82_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button82.Click
-        Dim Mask_Adrcss As Integer = 0
         m_svr1.Register(0) = 6000
         status_1 = m_svr1.PresetSingleRegister(ID_MODBUS, 54US)
         If status_1 = True Then
@@ -565,7 +560,6 @@ Partial Public Class ELVITRO840_Form1
     End Sub
 
     Private Sub Button83_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button83.Click
-        Dim Mask_Adrcss As Integer = 0
         m_svr1.Register(0) = 10000
         status_1 = m_svr1.PresetSingleRegister(ID_MODBUS, 54US)
         If status_1 = True Then

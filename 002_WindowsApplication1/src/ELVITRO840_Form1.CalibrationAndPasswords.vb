@@ -31,7 +31,6 @@ Partial Public Class ELVITRO840_Form1
     End Sub
 
     Private Sub Button46_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button46.Click
-        Dim p As Integer = 0
         m_svr1.Register(0) = TextBox1.Text
         status_1 = m_svr1.PresetSingleRegister(ID_MODBUS, CUShort(54))
         If status_1 Then

@@ -30,8 +30,7 @@ Partial Public Class ELVITRO840_Form1
         Static pre_error_code As UInt16
 
         ' Label400 shows "0" on every tick.
-        Dim timer_count As String = CStr(0)
-        Label400.Text = timer_count
+        Label400.Text = "0"
         Energy_Counter_Calibration_Cte = Read_Holding_Register(130)
         Energy_Counter = Read_Holding_Register(131)
         Label132.Text = CStr(Int_to_UInt(Energy_Counter))
