@@ -1,4 +1,3 @@
-Imports System.IO.Ports
 Partial Public Class ELVITRO840_Form1
     Inherits System.Windows.Forms.Form
 

@@ -1,7 +1,5 @@
 Imports Microsoft.VisualBasic
-Imports System
 Imports System.Drawing
-Imports System.Windows.Forms
 
 Partial Public Class ELVITRO840_Form1
     Inherits System.Windows.Forms.Form

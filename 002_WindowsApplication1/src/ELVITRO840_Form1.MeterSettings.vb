@@ -1,6 +1,4 @@
-Imports System.IO.Ports
 Imports System
-Imports System.Windows.Forms
 
 Partial Public Class ELVITRO840_Form1
 Inherits System.Windows.Forms.Form

@@ -1,10 +1,4 @@
 Imports System
-Imports System.Drawing
-Imports System.IO.Ports
-Imports System.Threading
-Imports System.Convert
-Imports System.Windows.Forms
-Imports System.Math
 Partial Public Class ELVITRO840_Form1
     Inherits System.Windows.Forms.Form
 

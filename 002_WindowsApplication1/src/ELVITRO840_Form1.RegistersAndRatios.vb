@@ -1,6 +1,3 @@
-Imports System.IO.Ports
-Imports System.Drawing.Drawing2D
-Imports System.Net.NetworkInformation
 Imports System.Math
 
 Partial Public Class ELVITRO840_Form1

@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
 Partial Public Class ELVITRO840_Form1
     Inherits System.Windows.Forms.Form
     Friend WithEvents PictureBox29 As System.Windows.Forms.PictureBox
