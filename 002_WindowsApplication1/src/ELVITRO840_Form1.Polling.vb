@@ -256,139 +256,139 @@ Partial Public Class ELVITRO840_Form1
         IRMS_Null = Read_Holding_Register(69) / Current_Ratio_Scale
 
 
-        Label71.Text = CStr(VRMS_Phase(0))
-        Label75.Text = CStr(VRMS_Phase(1))
-        Label78.Text = CStr(VRMS_Phase(2))
-        If (VRMS_Phase(0) <= Meter1.Range.Maximum) And (VRMS_Phase(0) >= Meter1.Range.Minimum) Then
+        Label71.Text = CStr(VRMS_Phase(L1))
+        Label75.Text = CStr(VRMS_Phase(L2))
+        Label78.Text = CStr(VRMS_Phase(L3))
+        If (VRMS_Phase(L1) <= Meter1.Range.Maximum) And (VRMS_Phase(L1) >= Meter1.Range.Minimum) Then
             Meter1.Caption = ""
-            Meter1.Value = VRMS_Phase(0)
+            Meter1.Value = VRMS_Phase(L1)
         Else
             Meter1.Caption = "Over flow"
         End If
 
-        If (VRMS_Phase(1) <= Meter2.Range.Maximum) And (VRMS_Phase(1) >= Meter2.Range.Minimum) Then
+        If (VRMS_Phase(L2) <= Meter2.Range.Maximum) And (VRMS_Phase(L2) >= Meter2.Range.Minimum) Then
             Meter2.Caption = ""
-            Meter2.Value = VRMS_Phase(1)
+            Meter2.Value = VRMS_Phase(L2)
         Else
             Meter2.Caption = "Over flow"
         End If
 
-        If (VRMS_Phase(2) <= Meter3.Range.Maximum) And (VRMS_Phase(2) >= Meter3.Range.Minimum) Then
+        If (VRMS_Phase(L3) <= Meter3.Range.Maximum) And (VRMS_Phase(L3) >= Meter3.Range.Minimum) Then
             Meter3.Caption = ""
-            Meter3.Value = VRMS_Phase(2)
+            Meter3.Value = VRMS_Phase(L3)
         Else
             Meter3.Caption = "Over flow"
         End If
 
-        Label81.Text = CStr(IRMS_Phase(0))
-        Label86.Text = CStr(IRMS_Phase(1))
-        Label82.Text = CStr(IRMS_Phase(2))
-        If (IRMS_Phase(0) <= Meter5.Range.Maximum) And (IRMS_Phase(0) >= Meter5.Range.Minimum) Then
+        Label81.Text = CStr(IRMS_Phase(L1))
+        Label86.Text = CStr(IRMS_Phase(L2))
+        Label82.Text = CStr(IRMS_Phase(L3))
+        If (IRMS_Phase(L1) <= Meter5.Range.Maximum) And (IRMS_Phase(L1) >= Meter5.Range.Minimum) Then
             Meter5.Caption = ""
-            Meter5.Value = IRMS_Phase(0)
+            Meter5.Value = IRMS_Phase(L1)
         Else
             Meter5.Caption = "Over flow"
         End If
 
 
-        If (IRMS_Phase(1) <= Meter4.Range.Maximum) And (IRMS_Phase(1) >= Meter4.Range.Minimum) Then
+        If (IRMS_Phase(L2) <= Meter4.Range.Maximum) And (IRMS_Phase(L2) >= Meter4.Range.Minimum) Then
             Meter4.Caption = ""
-            Meter4.Value = IRMS_Phase(1)
+            Meter4.Value = IRMS_Phase(L2)
         Else
             Meter4.Caption = "Over flow"
         End If
 
-        If (IRMS_Phase(2) <= Meter6.Range.Maximum) And (IRMS_Phase(2) >= Meter6.Range.Minimum) Then
+        If (IRMS_Phase(L3) <= Meter6.Range.Maximum) And (IRMS_Phase(L3) >= Meter6.Range.Minimum) Then
             Meter6.Caption = ""
-            Meter6.Value = IRMS_Phase(2)
+            Meter6.Value = IRMS_Phase(L3)
         Else
             Meter6.Caption = "Over flow"
         End If
 
-        Label93.Text = CStr(Power_P(0))
-        Label98.Text = CStr(Power_P(1))
-        Label94.Text = CStr(Power_P(2))
-        Label102.Text = CStr(Power_P(3))
-        If (Power_P(0) <= Meter9.Range.Maximum) And (Power_P(0) >= Meter9.Range.Minimum) Then
+        Label93.Text = CStr(Power_P(L1))
+        Label98.Text = CStr(Power_P(L2))
+        Label94.Text = CStr(Power_P(L3))
+        Label102.Text = CStr(Power_P(Total))
+        If (Power_P(L1) <= Meter9.Range.Maximum) And (Power_P(L1) >= Meter9.Range.Minimum) Then
             Meter9.Caption = ""
-            Meter9.Value = Power_P(0)
+            Meter9.Value = Power_P(L1)
         Else
             Meter9.Caption = "Over flow"
         End If
-        If (Power_P(1) <= Meter8.Range.Maximum) And (Power_P(1) >= Meter8.Range.Minimum) Then
+        If (Power_P(L2) <= Meter8.Range.Maximum) And (Power_P(L2) >= Meter8.Range.Minimum) Then
             Meter8.Caption = ""
-            Meter8.Value = Power_P(1)
+            Meter8.Value = Power_P(L2)
         Else
             Meter8.Caption = "Over flow"
         End If
-        If (Power_P(2) <= Meter10.Range.Maximum) And (Power_P(2) >= Meter10.Range.Minimum) Then
+        If (Power_P(L3) <= Meter10.Range.Maximum) And (Power_P(L3) >= Meter10.Range.Minimum) Then
             Meter10.Caption = ""
-            Meter10.Value = Power_P(2)
+            Meter10.Value = Power_P(L3)
         Else
             Meter10.Caption = "Over flow"
         End If
-        If (Power_P(3) <= Meter11.Range.Maximum) And (Power_P(3) >= Meter11.Range.Minimum) Then
+        If (Power_P(Total) <= Meter11.Range.Maximum) And (Power_P(Total) >= Meter11.Range.Minimum) Then
             Meter11.Caption = ""
-            Meter11.Value = Power_P(3)
+            Meter11.Value = Power_P(Total)
         Else
             Meter11.Caption = "Over flow"
         End If
 
-        Label108.Text = CStr(Power_Q(0))
-        Label113.Text = CStr(Power_Q(1))
-        Label109.Text = CStr(Power_Q(2))
-        Label105.Text = CStr(Power_Q(3))
-        If (Power_Q(0) <= Meter14.Range.Maximum) And (Power_Q(0) >= Meter14.Range.Minimum) Then
+        Label108.Text = CStr(Power_Q(L1))
+        Label113.Text = CStr(Power_Q(L2))
+        Label109.Text = CStr(Power_Q(L3))
+        Label105.Text = CStr(Power_Q(Total))
+        If (Power_Q(L1) <= Meter14.Range.Maximum) And (Power_Q(L1) >= Meter14.Range.Minimum) Then
             Meter14.Caption = ""
-            Meter14.Value = Power_Q(0)
+            Meter14.Value = Power_Q(L1)
         Else
             Meter14.Caption = "Over flow"
         End If
-        If (Power_Q(1) <= Meter13.Range.Maximum) And (Power_Q(1) >= Meter13.Range.Minimum) Then
+        If (Power_Q(L2) <= Meter13.Range.Maximum) And (Power_Q(L2) >= Meter13.Range.Minimum) Then
             Meter13.Caption = ""
-            Meter13.Value = Power_Q(1)
+            Meter13.Value = Power_Q(L2)
         Else
             Meter13.Caption = "Over flow"
         End If
-        If (Power_Q(2) <= Meter15.Range.Maximum) And (Power_Q(2) >= Meter15.Range.Minimum) Then
+        If (Power_Q(L3) <= Meter15.Range.Maximum) And (Power_Q(L3) >= Meter15.Range.Minimum) Then
             Meter15.Caption = ""
-            Meter15.Value = Power_Q(2)
+            Meter15.Value = Power_Q(L3)
         Else
             Meter15.Caption = "Over flow"
         End If
-        If (Power_Q(3) <= Meter12.Range.Maximum) And (Power_Q(3) >= Meter12.Range.Minimum) Then
+        If (Power_Q(Total) <= Meter12.Range.Maximum) And (Power_Q(Total) >= Meter12.Range.Minimum) Then
             Meter12.Caption = ""
-            Meter12.Value = Power_Q(3)
+            Meter12.Value = Power_Q(Total)
         Else
             Meter12.Caption = "Over flow"
         End If
 
-        Label117.Text = CStr(Power_Factor(3))
+        Label117.Text = CStr(Power_Factor(Total))
         ' Power factor can be negative, so the gauge range must include negative values for them
         ' to show.
-        If (Power_Factor(3) <= Meter16.Range.Maximum) And (Power_Factor(3) >= Meter16.Range.Minimum) Then
+        If (Power_Factor(Total) <= Meter16.Range.Maximum) And (Power_Factor(Total) >= Meter16.Range.Minimum) Then
             Meter16.Caption = ""
-            Meter16.Value = Power_Factor(3)
+            Meter16.Value = Power_Factor(Total)
         Else
             Meter16.Caption = "Out of range"
         End If
 
 
         'Power direction detect
-        If Power_P(3) >= 0 Then
-            If Math.Abs(Power_Factor(3)) = 1 Then
+        If Power_P(Total) >= 0 Then
+            If Math.Abs(Power_Factor(Total)) = 1 Then
                 Label126.Text = "Import / Resistive"
-            ElseIf Power_Q(3) > 0 Then
+            ElseIf Power_Q(Total) > 0 Then
                 Label126.Text = "Import / Lag"
-            ElseIf Power_Q(3) < 0 Then
+            ElseIf Power_Q(Total) < 0 Then
                 Label126.Text = "Import / Lead"
             End If
         Else
-            If Math.Abs(Power_Factor(3)) = 1 Then
+            If Math.Abs(Power_Factor(Total)) = 1 Then
                 Label126.Text = "Export / Resistive"
-            ElseIf Power_Q(3) > 0 Then
+            ElseIf Power_Q(Total) > 0 Then
                 Label126.Text = "Export / Lead"
-            ElseIf Power_Q(3) < 0 Then
+            ElseIf Power_Q(Total) < 0 Then
                 Label126.Text = "Export / Lag"
             End If
 
@@ -396,43 +396,43 @@ Partial Public Class ELVITRO840_Form1
 
         ' Gauges show unscaled register values, while these labels multiply by V_ratio, I_ratio
         ' and P_ratio.
-        Label232.Text = (VRMS_Phase(0) * V_ratio).ToString("N2")
-        Label233.Text = (VRMS_Phase(1) * V_ratio).ToString("N2")
-        Label234.Text = (VRMS_Phase(2) * V_ratio).ToString("N2")
+        Label232.Text = (VRMS_Phase(L1) * V_ratio).ToString("N2")
+        Label233.Text = (VRMS_Phase(L2) * V_ratio).ToString("N2")
+        Label234.Text = (VRMS_Phase(L3) * V_ratio).ToString("N2")
 
-        Label245.Text = (IRMS_Phase(0) * I_ratio).ToString("N3")
-        Label246.Text = (IRMS_Phase(1) * I_ratio).ToString("N3")
-        Label247.Text = (IRMS_Phase(2) * I_ratio).ToString("N3")
+        Label245.Text = (IRMS_Phase(L1) * I_ratio).ToString("N3")
+        Label246.Text = (IRMS_Phase(L2) * I_ratio).ToString("N3")
+        Label247.Text = (IRMS_Phase(L3) * I_ratio).ToString("N3")
         Label901.Text = (IRMS_Null * I_ratio).ToString("N3")
 
-        Label324.Text = (Power_P(0) * P_ratio).ToString("N2")
-        Label325.Text = (Power_P(1) * P_ratio).ToString("N2")
-        Label326.Text = (Power_P(2) * P_ratio).ToString("N2")
+        Label324.Text = (Power_P(L1) * P_ratio).ToString("N2")
+        Label325.Text = (Power_P(L2) * P_ratio).ToString("N2")
+        Label326.Text = (Power_P(L3) * P_ratio).ToString("N2")
 
         'Phase Power and angle
-        Label315.Text = (VRMS_Phase(0) * V_ratio - VRMS_Phase(1) * V_ratio).ToString("N2")
-        Label317.Text = (VRMS_Phase(1) * V_ratio - VRMS_Phase(2) * V_ratio).ToString("N2")
-        Label327.Text = (VRMS_Phase(0) * V_ratio - VRMS_Phase(2) * V_ratio).ToString("N2")
-        Label328.Text = (IRMS_Phase(0) * I_ratio - IRMS_Phase(1) * I_ratio).ToString("N2")
-        Label329.Text = (IRMS_Phase(1) * I_ratio - IRMS_Phase(2) * I_ratio).ToString("N2")
-        Label330.Text = (IRMS_Phase(0) * I_ratio - IRMS_Phase(2) * I_ratio).ToString("N2")
+        Label315.Text = (VRMS_Phase(L1) * V_ratio - VRMS_Phase(L2) * V_ratio).ToString("N2")
+        Label317.Text = (VRMS_Phase(L2) * V_ratio - VRMS_Phase(L3) * V_ratio).ToString("N2")
+        Label327.Text = (VRMS_Phase(L1) * V_ratio - VRMS_Phase(L3) * V_ratio).ToString("N2")
+        Label328.Text = (IRMS_Phase(L1) * I_ratio - IRMS_Phase(L2) * I_ratio).ToString("N2")
+        Label329.Text = (IRMS_Phase(L2) * I_ratio - IRMS_Phase(L3) * I_ratio).ToString("N2")
+        Label330.Text = (IRMS_Phase(L1) * I_ratio - IRMS_Phase(L3) * I_ratio).ToString("N2")
 
-        Label331.Text = (Power_P(0) * P_ratio - Power_P(1) * P_ratio).ToString("N2")
-        Label332.Text = (Power_P(1) * P_ratio - Power_P(2) * P_ratio).ToString("N2")
-        Label333.Text = (Power_P(0) * P_ratio - Power_P(2) * P_ratio).ToString("N2")
+        Label331.Text = (Power_P(L1) * P_ratio - Power_P(L2) * P_ratio).ToString("N2")
+        Label332.Text = (Power_P(L2) * P_ratio - Power_P(L3) * P_ratio).ToString("N2")
+        Label333.Text = (Power_P(L1) * P_ratio - Power_P(L3) * P_ratio).ToString("N2")
 
 
-        Label334.Text = (Power_Q(0) * P_ratio).ToString("N2")
+        Label334.Text = (Power_Q(L1) * P_ratio).ToString("N2")
 
-        Label335.Text = (Power_Q(1) * P_ratio).ToString("N2")
-        Label336.Text = (Power_Q(2) * P_ratio).ToString("N2")
-        Label337.Text = Power_Factor(0).ToString("N2")
-        Label338.Text = Power_Factor(1).ToString("N2")
-        Label339.Text = Power_Factor(2).ToString("N2")
+        Label335.Text = (Power_Q(L2) * P_ratio).ToString("N2")
+        Label336.Text = (Power_Q(L3) * P_ratio).ToString("N2")
+        Label337.Text = Power_Factor(L1).ToString("N2")
+        Label338.Text = Power_Factor(L2).ToString("N2")
+        Label339.Text = Power_Factor(L3).ToString("N2")
 
-        Label340.Text = Phase_Angle(0).ToString("N1")
-        Label341.Text = Phase_Angle(1).ToString("N1")
-        Label342.Text = Phase_Angle(2).ToString("N1")
+        Label340.Text = Phase_Angle(L1).ToString("N1")
+        Label341.Text = Phase_Angle(L2).ToString("N1")
+        Label342.Text = Phase_Angle(L3).ToString("N1")
 
         ' P_phase, V_phase and I_phase must index filled entries. VRMS_Phase is only filled for 0
         ' to 2, while Power_P and IRMS_Phase are filled for 0 to 3.
@@ -442,76 +442,76 @@ Partial Public Class ELVITRO840_Form1
 
         Label287.Text = Frequency.ToString("N2")
 
-        Label170.Text = (VRMS_Phase(0) * V_ratio).ToString("N2")
-        Label180.Text = (VRMS_Phase(1) * V_ratio).ToString("N2")
-        Label190.Text = (VRMS_Phase(2) * V_ratio).ToString("N2")
+        Label170.Text = (VRMS_Phase(L1) * V_ratio).ToString("N2")
+        Label180.Text = (VRMS_Phase(L2) * V_ratio).ToString("N2")
+        Label190.Text = (VRMS_Phase(L3) * V_ratio).ToString("N2")
         ' Index 3 of VRMS_Line is shown only here, next to the three phase voltages.
-        Label200.Text = (VRMS_Line(3) * V_ratio).ToString("N2")
+        Label200.Text = (VRMS_Line(L1L2L3) * V_ratio).ToString("N2")
 
-        Label293.Text = (VRMS_Phase_H1(0) * V_ratio).ToString("N2")
-        Label294.Text = (VRMS_Phase_H1(1) * V_ratio).ToString("N2")
-        Label295.Text = (VRMS_Phase_H1(2) * V_ratio).ToString("N2")
+        Label293.Text = (VRMS_Phase_H1(L1) * V_ratio).ToString("N2")
+        Label294.Text = (VRMS_Phase_H1(L2) * V_ratio).ToString("N2")
+        Label295.Text = (VRMS_Phase_H1(L3) * V_ratio).ToString("N2")
 
 
-        Label171.Text = (IRMS_Phase(0) * I_ratio).ToString("N3")
-        Label181.Text = (IRMS_Phase(1) * I_ratio).ToString("N3")
-        Label191.Text = (IRMS_Phase(2) * I_ratio).ToString("N3")
-        Label201.Text = (IRMS_Phase(3) * I_ratio).ToString("N3")
+        Label171.Text = (IRMS_Phase(L1) * I_ratio).ToString("N3")
+        Label181.Text = (IRMS_Phase(L2) * I_ratio).ToString("N3")
+        Label191.Text = (IRMS_Phase(L3) * I_ratio).ToString("N3")
+        Label201.Text = (IRMS_Phase(Total) * I_ratio).ToString("N3")
 
-        Label296.Text = (IRMS_Phase_H1(0) * I_ratio).ToString("N3")
-        Label297.Text = (IRMS_Phase_H1(1) * I_ratio).ToString("N3")
-        Label298.Text = (IRMS_Phase_H1(2) * I_ratio).ToString("N3")
+        Label296.Text = (IRMS_Phase_H1(L1) * I_ratio).ToString("N3")
+        Label297.Text = (IRMS_Phase_H1(L2) * I_ratio).ToString("N3")
+        Label298.Text = (IRMS_Phase_H1(L3) * I_ratio).ToString("N3")
 
-        Label172.Text = (Power_P(0) * P_ratio).ToString("N2")
-        Label182.Text = (Power_P(1) * P_ratio).ToString("N2")
-        Label192.Text = (Power_P(2) * P_ratio).ToString("N2")
-        Label202.Text = (Power_P(3) * P_ratio).ToString("N2")
+        Label172.Text = (Power_P(L1) * P_ratio).ToString("N2")
+        Label182.Text = (Power_P(L2) * P_ratio).ToString("N2")
+        Label192.Text = (Power_P(L3) * P_ratio).ToString("N2")
+        Label202.Text = (Power_P(Total) * P_ratio).ToString("N2")
 
-        Label299.Text = (Power_P_H1(0) * P_ratio).ToString("N2")
-        Label300.Text = (Power_P_H1(1) * P_ratio).ToString("N2")
-        Label301.Text = (Power_P_H1(2) * P_ratio).ToString("N2")
-        Label302.Text = (Power_P_H1(3) * P_ratio).ToString("N2")
+        Label299.Text = (Power_P_H1(L1) * P_ratio).ToString("N2")
+        Label300.Text = (Power_P_H1(L2) * P_ratio).ToString("N2")
+        Label301.Text = (Power_P_H1(L3) * P_ratio).ToString("N2")
+        Label302.Text = (Power_P_H1(Total) * P_ratio).ToString("N2")
 
-        Label173.Text = (Power_Q(0) * P_ratio).ToString("N2")
-        Label183.Text = (Power_Q(1) * P_ratio).ToString("N2")
-        Label193.Text = (Power_Q(2) * P_ratio).ToString("N2")
-        Label203.Text = (Power_Q(3) * P_ratio).ToString("N2")
+        Label173.Text = (Power_Q(L1) * P_ratio).ToString("N2")
+        Label183.Text = (Power_Q(L2) * P_ratio).ToString("N2")
+        Label193.Text = (Power_Q(L3) * P_ratio).ToString("N2")
+        Label203.Text = (Power_Q(Total) * P_ratio).ToString("N2")
 
-        Label174.Text = (Power_S(0) * P_ratio).ToString("N2")
-        Label184.Text = (Power_S(1) * P_ratio).ToString("N2")
-        Label194.Text = (Power_S(2) * P_ratio).ToString("N2")
-        Label204.Text = (Power_S(3) * P_ratio).ToString("N2")
+        Label174.Text = (Power_S(L1) * P_ratio).ToString("N2")
+        Label184.Text = (Power_S(L2) * P_ratio).ToString("N2")
+        Label194.Text = (Power_S(L3) * P_ratio).ToString("N2")
+        Label204.Text = (Power_S(Total) * P_ratio).ToString("N2")
 
-        Label175.Text = Power_Factor(0).ToString("N2")
-        Label185.Text = Power_Factor(1).ToString("N2")
-        Label195.Text = Power_Factor(2).ToString("N2")
-        Label205.Text = Power_Factor(3).ToString("N2")
+        Label175.Text = Power_Factor(L1).ToString("N2")
+        Label185.Text = Power_Factor(L2).ToString("N2")
+        Label195.Text = Power_Factor(L3).ToString("N2")
+        Label205.Text = Power_Factor(Total).ToString("N2")
 
-        Label176.Text = Load_Type_Detection(Power_P(0), Power_Q(0))
-        Label186.Text = Load_Type_Detection(Power_P(1), Power_Q(1))
-        Label196.Text = Load_Type_Detection(Power_P(2), Power_Q(2))
-        Label206.Text = Load_Type_Detection(Power_P(3), Power_Q(3))
+        Label176.Text = Load_Type_Detection(Power_P(L1), Power_Q(L1))
+        Label186.Text = Load_Type_Detection(Power_P(L2), Power_Q(L2))
+        Label196.Text = Load_Type_Detection(Power_P(L3), Power_Q(L3))
+        Label206.Text = Load_Type_Detection(Power_P(Total), Power_Q(Total))
 
-        Label177.Text = Active_Power_Direction(Power_P(0))
-        Label187.Text = Active_Power_Direction(Power_P(1))
-        Label197.Text = Active_Power_Direction(Power_P(2))
-        Label207.Text = Active_Power_Direction(Power_P(3))
+        Label177.Text = Active_Power_Direction(Power_P(L1))
+        Label187.Text = Active_Power_Direction(Power_P(L2))
+        Label197.Text = Active_Power_Direction(Power_P(L3))
+        Label207.Text = Active_Power_Direction(Power_P(Total))
 
-        Label178.Text = Phase_Angle(0).ToString("N1")
-        Label188.Text = Phase_Angle(1).ToString("N1")
-        Label198.Text = Phase_Angle(2).ToString("N1")
+        Label178.Text = Phase_Angle(L1).ToString("N1")
+        Label188.Text = Phase_Angle(L2).ToString("N1")
+        Label198.Text = Phase_Angle(L3).ToString("N1")
 
-        Label179.Text = (VRMS_Line(0) * V_ratio).ToString("N2")
-        Label189.Text = (VRMS_Line(1) * V_ratio).ToString("N2")
-        Label199.Text = (VRMS_Line(2) * V_ratio).ToString("N2")
+        Label179.Text = (VRMS_Line(L1L2) * V_ratio).ToString("N2")
+        Label189.Text = (VRMS_Line(L1L3) * V_ratio).ToString("N2")
+        Label199.Text = (VRMS_Line(L2L3) * V_ratio).ToString("N2")
 
-        Label303.Text = (VRMS_Line_H1(0) * V_ratio).ToString("N2")
-        Label304.Text = (VRMS_Line_H1(1) * V_ratio).ToString("N2")
-        Label305.Text = (VRMS_Line_H1(2) * V_ratio).ToString("N2")
+        Label303.Text = (VRMS_Line_H1(L1L2) * V_ratio).ToString("N2")
+        Label304.Text = (VRMS_Line_H1(L1L3) * V_ratio).ToString("N2")
+        Label305.Text = (VRMS_Line_H1(L2L3) * V_ratio).ToString("N2")
 
-        Label208.Text = Voltage_Phase_Angle(0).ToString("N1")
-        Label209.Text = Voltage_Phase_Angle(1).ToString("N1")
-        Label210.Text = Voltage_Phase_Angle(2).ToString("N1")
+        Label208.Text = Voltage_Phase_Angle(L1).ToString("N1")
+        Label209.Text = Voltage_Phase_Angle(L2).ToString("N1")
+        Label210.Text = Voltage_Phase_Angle(L3).ToString("N1")
 
         Label211.Text = Voltage_unit
         Label145.Text = Voltage_unit
@@ -551,7 +551,7 @@ Partial Public Class ELVITRO840_Form1
 
         ' THD_P_Power(3) is filled by the second loop. The voltage and current THD arrays have no
         ' index 3.
-        Label316.Text = THD_P_Power(3).ToString("N1")
+        Label316.Text = THD_P_Power(Total).ToString("N1")
     End Sub
 
 End Class
